@@ -301,8 +301,8 @@ Partial Module AeroPlaneModule
             ReDim PanelAreas(EndPanel), HorizontalAreas(EndPanel), VerticalAreas(EndPanel), MeanAerodynamicChords(EndPanel), FocusX(EndPanel), AreaWeights(EndPanel)
             ' ReDim without Preserve zeroes these arrays. Index 0 of each is a running total, so
             ' every call of Calc starts its sums from zero.
-            ReDim PanelAreas2(VLMStepL_), Sh2(VLMStepL_), Sv2(VLMStepL_), MeanAerodynamicChords2(VLMStepL_), XF2(VLMStepL_), Aa2(VLMStepL_)
-            ReDim C2(VLMStepL_), L2(VLMStepL_), FL2(VLMStepL_)
+            ReDim PanelAreas2(VLMstepL), Sh2(VLMstepL), Sv2(VLMstepL), MeanAerodynamicChords2(VLMstepL), XF2(VLMstepL), Aa2(VLMstepL)
+            ReDim C2(VLMstepL), L2(VLMstepL), FL2(VLMstepL)
             ENV_F = 0
             ENV_P = 0
             AspectRatio = 0
@@ -403,10 +403,10 @@ Partial Module AeroPlaneModule
                     'Save LE Sweep on leading edge points
                     For i = 0 To EndPanel
                         ' This maps a station to the nearest interpolated index over the half
-                        ' span. With VLMStepL_ 40, a station at 30 of a half span of 60 gives
+                        ' span. With VLMstepL 40, a station at 30 of a half span of 60 gives
                         ' index 20. Index 0 is moved to 1 so the backward difference below has a
                         ' previous point.
-                        sdpos = CInt(Math.Round(VLMStepL_ * LEptsX_F(i) / (ENV_F / 2)))
+                        sdpos = CInt(Math.Round(VLMstepL * LEptsX_F(i) / (ENV_F / 2)))
                         If sdpos = 0 Then sdpos += 1
                         Sweep(i) = Math.Atan((LESptsY(sdpos) - LESptsY(sdpos - 1)) / (LESptsX_F(sdpos) - LESptsX_F(sdpos - 1)))
                     Next i
@@ -433,7 +433,7 @@ Partial Module AeroPlaneModule
                     Next i
 
                     Dim r, xp As Single
-                    For tt = 0 To StepL
+                    For tt = 0 To VLMstepL
                         ACshift(tt) = 0
                         For i = 0 To EndPanel
                             r = Math.Abs(LESptsX_F(tt) - LEptsX_F(i)) / Chords(i)
@@ -448,7 +448,7 @@ Partial Module AeroPlaneModule
                         Next i
                     Next
                 Else
-                    For i = 0 To StepL
+                    For i = 0 To VLMstepL
                         ACshift(i) = 0
                     Next
                 End If ' Kuchemann
@@ -457,8 +457,8 @@ Partial Module AeroPlaneModule
                 ' The divisions by the total areas below need a positive area. Otherwise the Else
                 ' branch zeroes the results, including the spans already summed above.
                 If PanelAreas(0) > 0 Then
-                    For i = 0 To StepL
-                        LESptsX_P(i) = If(i > 1, LESptsX_P(i - 1) + (LESptsX_F(i) - LESptsX_F(i - 1)) * Math.Cos(LESptsD(i)), 0)
+                    For i = 0 To VLMstepL
+                        LESptsX_P(i) = If(i > 0, LESptsX_P(i - 1) + (LESptsX_F(i) - LESptsX_F(i - 1)) * Math.Cos(LESptsD(i)), 0)
                         C2(i) = TESptsY(i) - LESptsY(i)
                         FL2(i) = LESptsY(i)
                         If i > 0 Then
@@ -473,7 +473,7 @@ Partial Module AeroPlaneModule
                             Sv2(0) += symm * Sv2(i)
                         End If
                     Next
-                    For i = 1 To StepL
+                    For i = 1 To VLMstepL
                         MeanAerodynamicChords2(0) += MeanAerodynamicChords2(i) * symm * Sh2(i) / Sh2(0)
                         XF2(0) += XF2(i) * symm * Sh2(i) / Sh2(0)
                         FL2(0) += FL2(i) * symm * Sh2(i) / Sh2(0)
@@ -496,7 +496,7 @@ Partial Module AeroPlaneModule
                         AreaWeights(0) += AspectRatio / (AspectRatio + 2) * symm * PanelAreas(i) * AreaWeights(i) / PanelAreas(0)
                     Next
 
-                    For i = 1 To StepL
+                    For i = 1 To VLMstepL
                         Aa2(0) += A_Polhamus * symm * PanelAreas2(i) * Aa2(i) / PanelAreas2(0)
                     Next
 
@@ -519,6 +519,267 @@ Partial Module AeroPlaneModule
                 End If
             End If
         End Sub
+
+        ''' <summary>
+        ''' Solves the wing at Alpha (°) and Speed (m/s) over VLMstepL + 1 equal strips, left to right
+        ''' over the full span, three ways: 1.5D Polhamus (_D) from the wing's own linear model,
+        ''' linear vortex lattice (_L: 2 pi per radian from the local zero-lift angle) and
+        ''' non-linear (_N: the local foil polar at the effective angle, iterated). Horseshoe vortices
+        ''' lie on the quarter-chord line shifted by ACshift, control points at three quarters chord.
+        ''' Downwash (°) applies on the part of the span that SpanRatio covers; CGpos (mm) is in the
+        ''' wing's frame. Calc must have run. Wing is kept for the callers' signature.
+        ''' </summary>
+        Sub CalcVLM(ByVal Alpha As Double, ByVal Speed As Double, ByVal CGpos As Double, ByVal Downwash As Double,
+                    ByVal SpanRatio As Double, ByVal Wing As Integer)
+
+            Dim n As Integer = VLMstepL
+            For Each arr As Double() In {spanPos, VLMchord, npPos, LocalReynolds, VLMalpha0, VlmFoilMomentZero, locClmax, VLMtwist,
+                                        VLMAlpha_P, locAlphai_L, locAlphai_N, LocalFoilLiftLinear, LocalFoilLiftNonLinear,
+                                        LocalProjectedLiftLinear, LocalProjectedLiftNonLinear, LocalInducedDragLinear,
+                                        LocalInducedDragNonLinear, LocalDragLinear, LocalDragNonLinear, LocalMomentLinear,
+                                        LocalMomentNonLinear, LocalMomentCgLinear, LocalMomentCgNonLinear}
+                Array.Clear(arr, 0, arr.Length)
+            Next
+            meanCl_D = 0 : meanCd_D = 0 : meanCdi_D = 0 : meanCdtot_D = 0 : meanClCd_D = 0 : meanCm_D = 0 : meanCmCG_D = 0
+            meanCl_L = 0 : meanCd_L = 0 : meanCdi_L = 0 : meanCdtot_L = 0 : meanClCd_L = 0 : meanCm_L = 0 : meanCmCG_L = 0
+            meanCl_N = 0 : meanCd_N = 0 : meanCdi_N = 0 : meanCdtot_N = 0 : meanClCd_N = 0 : meanCm_N = 0 : meanCmCG_N = 0
+            Oswald_L = 0 : Oswald_N = 0 : meanAlpha0 = 0 : meanCm0 = 0
+            If EndPanel = 0 OrElse PanelAreas2(0) <= 0 Then Exit Sub
+
+            ' A mirrored wing spans both halves; a single surface spans its own length from the root.
+            Dim mirrored As Boolean = Xrot(0) < 90
+            Dim span As Double = If(mirrored, 2, 1) * LESptsX_F(n)
+            Dim width As Double = span / (n + 1)
+            Dim sref As Double = PanelAreas2(0) * 10000
+            Dim mac As Double = MeanAerodynamicChords2(0)
+            Dim rad As Double = Math.PI / 180
+
+            ' Each foil station takes its own polar, or the nearest loaded one.
+            Dim polars(EndPanel) As MyFoilPolar
+            For k As Integer = 0 To EndPanel
+                Dim best As Integer = -1
+                For kk As Integer = 0 To EndPanel
+                    If FoilPolars(kk) IsNot Nothing AndAlso FoilPolars(kk).Name <> "No Foil" AndAlso
+                        (best < 0 OrElse Math.Abs(kk - k) < Math.Abs(best - k)) Then best = kk
+                Next
+                polars(k) = If(best < 0, FoilPolars(k), FoilPolars(best))
+            Next
+
+            ' Strip edges: projected lateral position (the dihedral folds the span) and the point of
+            ' the bound vortex.
+            Dim yEdge(n + 1), xEdge(n + 1) As Double
+            For j As Integer = 0 To n + 1
+                Dim s As Double = -span / 2 + j * width
+                Dim sLocal As Double = If(mirrored, Math.Abs(s), s + span / 2)
+                yEdge(j) = If(mirrored, Math.Sign(s), 1) * Station(LESptsX_P, sLocal)
+                If Not mirrored Then yEdge(j) -= Station(LESptsX_P, span) / 2
+                xEdge(j) = Station(LESptsY, sLocal) + (0.25 + Station(ACshift, sLocal)) * (Station(TESptsY, sLocal) - Station(LESptsY, sLocal))
+            Next
+            ' Strip centres: chord, control point, local angles and the panel of the foil blend.
+            Dim yMid(n), xCtl(n), dihed(n), aGeo(n), tPanel(n) As Double
+            Dim panelOf(n) As Integer
+            For j As Integer = 0 To n
+                Dim s As Double = -span / 2 + (j + 0.5) * width
+                Dim sLocal As Double = If(mirrored, Math.Abs(s), s + span / 2)
+                Dim le As Double = Station(LESptsY, sLocal)
+                Dim chord As Double = Station(TESptsY, sLocal) - le
+                spanPos(j) = s / (span / 2)
+                VLMchord(j) = chord / (span / 2)
+                dihed(j) = Station(LESptsD, sLocal)
+                VLMtwist(j) = Station(TEStwist, sLocal)
+                yMid(j) = (yEdge(j) + yEdge(j + 1)) / 2
+                xCtl(j) = le + 0.75 * chord
+                npPos(j) = CGpos - (le + (0.25 + Station(ACshift, sLocal)) * chord)
+                LocalReynolds(j) = 70 * chord * Speed
+                aGeo(j) = (Alpha + VLMtwist(j) - If(Math.Abs(s) <= SpanRatio * span / 2, Downwash, 0)) * Math.Cos(dihed(j))
+                VLMAlpha_P(j) = aGeo(j)
+                Dim k As Integer = 1
+                Do While k < EndPanel AndAlso LEptsX_F(k) < sLocal
+                    k += 1
+                Loop
+                panelOf(j) = k
+                tPanel(j) = Math.Min(1, Math.Max(0, (sLocal - LEptsX_F(k - 1)) / (LEptsX_F(k) - LEptsX_F(k - 1))))
+                VLMalpha0(j) = (1 - tPanel(j)) * CHalpha0(k - 1) + tPanel(j) * CHalpha0(k)
+                VlmFoilMomentZero(j) = (1 - tPanel(j)) * CHcm0(k - 1) + tPanel(j) * CHcm0(k)
+            Next
+
+            ' Wash at each control point from each unit horseshoe, and the lifting-line induced
+            ' angle at each bound vortex from the trailing legs.
+            Dim a(n, n), induced(n, n) As Double
+            For i As Integer = 0 To n
+                For k As Integer = 0 To n
+                    a(i, k) = HorseshoeWash(xCtl(i), yMid(i), xEdge(k), yEdge(k), xEdge(k + 1), yEdge(k + 1))
+                    induced(i, k) = (1 / (yEdge(k + 1) - yMid(i)) - 1 / (yEdge(k) - yMid(i))) / (4 * Math.PI)
+                Next
+            Next
+
+            ' Linear: the circulation (per unit speed, mm) whose wash cancels the angle from the
+            ' zero-lift line.
+            Dim rhs(n) As Double
+            For i As Integer = 0 To n
+                rhs(i) = (aGeo(i) - VLMalpha0(i) * Math.Cos(dihed(i))) * rad
+            Next
+            Dim gammaL() As Double = Solve(a, rhs)
+            Dim gammaN() As Double = CType(gammaL.Clone, Double())
+
+            ' Non-linear: the foil polar at the effective angle sets the circulation, relaxed until
+            ' it settles.
+            Dim clN(n), cdN(n), cmN(n), aiN(n) As Double
+            For iteration As Integer = 1 To 60
+                Dim change As Double = 0
+                For j As Integer = 0 To n
+                    aiN(j) = 0
+                    For k As Integer = 0 To n
+                        aiN(j) += induced(j, k) * gammaN(k)
+                    Next
+                    FoilCoefficients(polars(panelOf(j) - 1), polars(panelOf(j)), tPanel(j), LocalReynolds(j), aGeo(j) - aiN(j) / rad,
+                                     clN(j), cdN(j), cmN(j), locClmax(j))
+                    Dim target As Double = 0.5 * VLMchord(j) * span / 2 * clN(j)
+                    change = Math.Max(change, Math.Abs(target - gammaN(j)) / Math.Max(1, Math.Abs(target)))
+                    gammaN(j) += 0.3 * (target - gammaN(j))
+                Next
+                If change < 0.0005 Then Exit For
+            Next
+
+            Dim liftL, liftN, dragL, dragN, indL, indN, momL, momN, cgL, cgN, alpha0Sum, cm0Sum As Double
+            For j As Integer = 0 To n
+                Dim chord As Double = VLMchord(j) * span / 2
+                Dim ds As Double = chord * width
+                Dim aiL As Double = 0
+                For k As Integer = 0 To n
+                    aiL += induced(j, k) * gammaL(k)
+                Next
+                Dim cdL, unused As Double
+                FoilCoefficients(polars(panelOf(j) - 1), polars(panelOf(j)), tPanel(j), LocalReynolds(j), aGeo(j) - aiL / rad,
+                                 unused, cdL, unused, unused)
+                locAlphai_L(j) = aiL / rad
+                locAlphai_N(j) = aiN(j) / rad
+                LocalFoilLiftLinear(j) = 2 * gammaL(j) / chord
+                LocalFoilLiftNonLinear(j) = 2 * gammaN(j) / chord
+                LocalProjectedLiftLinear(j) = LocalFoilLiftLinear(j) * Math.Cos(dihed(j))
+                LocalProjectedLiftNonLinear(j) = LocalFoilLiftNonLinear(j) * Math.Cos(dihed(j))
+                LocalInducedDragLinear(j) = LocalFoilLiftLinear(j) * aiL
+                LocalInducedDragNonLinear(j) = LocalFoilLiftNonLinear(j) * aiN(j)
+                LocalDragLinear(j) = cdL
+                LocalDragNonLinear(j) = cdN(j)
+                LocalMomentLinear(j) = VlmFoilMomentZero(j)
+                LocalMomentNonLinear(j) = cmN(j)
+                ' Nose-up positive about the CG: lift behind the CG pitches down.
+                LocalMomentCgLinear(j) = LocalMomentLinear(j) + LocalProjectedLiftLinear(j) * npPos(j) / chord
+                LocalMomentCgNonLinear(j) = LocalMomentNonLinear(j) + LocalProjectedLiftNonLinear(j) * npPos(j) / chord
+                liftL += LocalProjectedLiftLinear(j) * ds : liftN += LocalProjectedLiftNonLinear(j) * ds
+                dragL += cdL * ds : dragN += cdN(j) * ds
+                indL += LocalInducedDragLinear(j) * ds : indN += LocalInducedDragNonLinear(j) * ds
+                momL += LocalMomentLinear(j) * chord * ds : momN += LocalMomentNonLinear(j) * chord * ds
+                cgL += LocalMomentCgLinear(j) * chord * ds : cgN += LocalMomentCgNonLinear(j) * chord * ds
+                alpha0Sum += (VLMalpha0(j) - VLMtwist(j)) * ds
+                cm0Sum += VlmFoilMomentZero(j) * chord * ds
+            Next
+
+            ' Means over the wing's own area and MAC.
+            meanAlpha0 = alpha0Sum / sref
+            meanCm0 = cm0Sum / (sref * mac)
+            meanCl_L = liftL / sref : meanCl_N = liftN / sref
+            meanCd_L = dragL / sref : meanCd_N = dragN / sref
+            meanCdi_L = indL / sref : meanCdi_N = indN / sref
+            meanCm_L = momL / (sref * mac) : meanCm_N = momN / (sref * mac)
+            meanCmCG_L = cgL / (sref * mac) : meanCmCG_N = cgN / (sref * mac)
+            Oswald_L = If(meanCdi_L > 0, meanCl_L ^ 2 / (Math.PI * AspectRatio2 * meanCdi_L), 0)
+            Oswald_N = If(meanCdi_N > 0, meanCl_N ^ 2 / (Math.PI * AspectRatio2 * meanCdi_N), 0)
+
+            ' 1.5D: the wing's own linear lift model and the induced drag of its aspect ratio.
+            meanCl_D = dCldAlpha * Aa2(0) * (Alpha - meanAlpha0)
+            meanCdi_D = meanCl_D ^ 2 / (Math.PI * AspectRatio2)
+            meanCd_D = meanCd_L
+            meanCm_D = meanCm0
+            meanCmCG_D = meanCm0 + meanCl_D * (CGpos - XF2(0)) / mac
+
+            meanCdtot_D = meanCd_D + meanCdi_D : meanCdtot_L = meanCd_L + meanCdi_L : meanCdtot_N = meanCd_N + meanCdi_N
+            meanClCd_D = meanCl_D / meanCdtot_D : meanClCd_L = meanCl_L / meanCdtot_L : meanClCd_N = meanCl_N / meanCdtot_N
+        End Sub
+
+        ''' <summary>
+        ''' Value of a span-wise array (one entry per station of LESptsX_F) at distance s from the
+        ''' root, linear between stations.
+        ''' </summary>
+        Private Function Station(ByVal values As IList, ByVal s As Double) As Double
+            If s <= LESptsX_F(0) Then Return CDbl(values(0))
+            For i As Integer = 1 To VLMstepL
+                If LESptsX_F(i) >= s Then
+                    Dim t As Double = (s - LESptsX_F(i - 1)) / Math.Max(0.000000001, LESptsX_F(i) - LESptsX_F(i - 1))
+                    Return (1 - t) * CDbl(values(i - 1)) + t * CDbl(values(i))
+                End If
+            Next
+            Return CDbl(values(VLMstepL))
+        End Function
+
+        ''' <summary>
+        ''' Foil coefficients at a place t along a panel, blended between the polars of its ends.
+        ''' </summary>
+        Private Shared Sub FoilCoefficients(ByVal p0 As MyFoilPolar, ByVal p1 As MyFoilPolar, ByVal t As Double, ByVal Re As Double,
+                                            ByVal alpha As Double, ByRef cl As Double, ByRef cd As Double, ByRef cm As Double, ByRef clmax As Double)
+            Dim cl0, cd0, cm0, max0 As Single
+            p0.ClCdCm(CSng(Re), CSng(alpha), cl0, cd0, cm0, max0)
+            Dim cl1 As Single = cl0, cd1 As Single = cd0, cm1 As Single = cm0, max1 As Single = max0
+            If t > 0 AndAlso p1 IsNot p0 Then p1.ClCdCm(CSng(Re), CSng(alpha), cl1, cd1, cm1, max1)
+            cl = (1 - t) * cl0 + t * cl1
+            cd = (1 - t) * cd0 + t * cd1
+            cm = (1 - t) * cm0 + t * cm1
+            clmax = (1 - t) * max0 + t * max1
+        End Sub
+
+        ''' <summary>
+        ''' Upwash at (x, y) of a planar horseshoe vortex of unit strength whose bound segment runs
+        ''' from (xa, ya) to (xb, yb) and whose legs trail downstream (x growing).
+        ''' </summary>
+        Private Shared Function HorseshoeWash(ByVal x As Double, ByVal y As Double, ByVal xa As Double, ByVal ya As Double,
+                                              ByVal xb As Double, ByVal yb As Double) As Double
+            Dim ra As Double = Math.Sqrt((x - xa) ^ 2 + (y - ya) ^ 2)
+            Dim rb As Double = Math.Sqrt((x - xb) ^ 2 + (y - yb) ^ 2)
+            Dim bound As Double = ((xb - xa) * (x - xa) + (yb - ya) * (y - ya)) / ra - ((xb - xa) * (x - xb) + (yb - ya) * (y - yb)) / rb
+            bound /= (x - xa) * (y - yb) - (x - xb) * (y - ya)
+            Dim legA As Double = (1 + (x - xa) / ra) / (ya - y)
+            Dim legB As Double = (1 + (x - xb) / rb) / (yb - y)
+            Return -(bound - legA + legB) / (4 * Math.PI)
+        End Function
+
+        ''' <summary>
+        ''' Gaussian elimination with partial pivoting.
+        ''' </summary>
+        Private Shared Function Solve(ByVal m(,) As Double, ByVal b() As Double) As Double()
+            Dim n As Integer = b.Length
+            Dim a(n - 1, n) As Double
+            For i As Integer = 0 To n - 1
+                For j As Integer = 0 To n - 1
+                    a(i, j) = m(i, j)
+                Next
+                a(i, n) = b(i)
+            Next
+            For c As Integer = 0 To n - 1
+                Dim pivot As Integer = c
+                For r As Integer = c + 1 To n - 1
+                    If Math.Abs(a(r, c)) > Math.Abs(a(pivot, c)) Then pivot = r
+                Next
+                For j As Integer = 0 To n
+                    Dim tmp As Double = a(c, j) : a(c, j) = a(pivot, j) : a(pivot, j) = tmp
+                Next
+                For r As Integer = c + 1 To n - 1
+                    Dim f As Double = a(r, c) / a(c, c)
+                    For j As Integer = c To n
+                        a(r, j) -= f * a(c, j)
+                    Next
+                Next
+            Next
+            Dim x(n - 1) As Double
+            For r As Integer = n - 1 To 0 Step -1
+                Dim sum As Double = a(r, n)
+                For j As Integer = r + 1 To n - 1
+                    sum -= a(r, j) * x(j)
+                Next
+                x(r) = sum / a(r, r)
+            Next
+            Return x
+        End Function
 
         ''' <summary>
         ''' Lift-slope factors from two solutions: each change in mean Cl is divided by the angle

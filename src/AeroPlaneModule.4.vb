@@ -144,6 +144,38 @@ Partial Public Module AeroPlaneModule
 
         End Sub
 
+
+        ''' <summary>
+        ''' Writes the wing's outline into the plane drawing, laid out as MyFuse.WriteDXF lays out the
+        ''' fuselage: top view from the span-wise leading and trailing edges (mirrored when the wing
+        ''' is), front view of the dihedral chain below it at -DecY, side view of the root chord
+        ''' beside it at DecX, as DrawFront and DrawLeft draw them. A wing without panels writes
+        ''' nothing.
+        ''' </summary>
+        Public Sub WriteDXF(ByRef sb As System.Text.StringBuilder, ByVal DecX As Single, ByVal DecY As Single)
+            If EndPanel = 0 Then Exit Sub
+            Dim mirrored As Boolean = Xrot(0) < 90
+            Dim n As Integer = VLMstepL
+            Dim outline(2 * n + 1) As Point2Ddbl
+            For i As Integer = 0 To n
+                outline(i) = New Point2Ddbl(Ypos + LESptsX_P(i), -(Xpos + LESptsY(i)), False)
+                outline(2 * n + 1 - i) = New Point2Ddbl(Ypos + LESptsX_P(i), -(Xpos + TESptsY(i)), False)
+            Next
+            Dim front(EndPanel) As Point2Ddbl
+            front(0) = New Point2Ddbl(Ypos, Zpos - DecY, False)
+            For i As Integer = 1 To EndPanel
+                Dim angle As Double = DihedralAngles(i - 1) - If(mirrored, 0, Math.PI / 2)
+                front(i) = New Point2Ddbl(front(i - 1).X + PanelLengths(i) * Math.Cos(angle), front(i - 1).Y + PanelLengths(i) * Math.Sin(angle), False)
+            Next
+            For Each side As Integer In If(mirrored, {1, -1}, {1})
+                DxfPolyline(sb, 0, 0, 0, 1, 0, outline.Select(Function(p) New Point2Ddbl(side * p.X, p.Y, False)).ToArray, 5, "CONTINUOUS")
+                DxfPolyline(sb, 0, 0, 0, 1, 0, front.Select(Function(p) New Point2Ddbl(side * p.X, p.Y, False)).ToArray, 5, "CONTINUOUS")
+            Next
+            Dim x0 As Double = DecX + If(mirrored, Zpos, 0)
+            Dim rot As Double = YRotations(0) * Math.PI / 180
+            DxfLine(sb, x0, -Xpos, x0 - Chords(0) * Math.Sin(rot), -(Xpos + Chords(0) * Math.Cos(rot)), 5, "CONTINUOUS")
+        End Sub
+
     End Class
 
     Partial Public Class MyFuse

@@ -428,7 +428,7 @@ Partial Public Module AeroPlaneModule
                             ' of two end points. For example, an extent of 200 with y = 12 and an
                             ' end mean of 2 gives 0.05.
                             Pts(i).X = Profil(i).X / (xmax - xmin)
-                            Pts(i).Y = (Profil(i).Y - ((Profil(0).Y + Profil(nbPts - 1).Y) / 2)) / (xmax - xmin)
+                            Pts(i).Y = (Profil(i).Y - ((Profil(0).Y + Profil(nbPts).Y) / 2)) / (xmax - xmin)
                         Next
                     Catch
                         MsgBox(txt_FileReadError(LangIndex))

@@ -593,6 +593,41 @@ Partial Public Module ChartZoomPan
         End If
     End Sub
 
+    ''' <summary>
+    ''' A left press starts the zoom rectangle or the pan that the chart menu allowed. It leaves
+    ''' openingAllowed alone, which the form's own handler may have set just before.
+    ''' </summary>
+    Private Sub Chart_MouseDown(chart As Object, e As System.Windows.Forms.MouseEventArgs)
+        If e.Button <> MouseButtons.Left Then Exit Sub
+        If chart.Tag.zoomingAllowed Then
+            zoomRect = New Rectangle(e.Location, Size.Empty)
+            zoomingNow = True
+            DrawZoomRect(chart)
+        ElseIf chart.Tag.panningAllowed Then
+            panStart = e.Location
+            panningNow = True
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The left release ends the zoom (the rectangle made positive, then applied) or the pan, and
+    ''' the menu action with it.
+    ''' </summary>
+    Private Sub Chart_MouseUp(chart As Object, e As System.Windows.Forms.MouseEventArgs)
+        If e.Button <> MouseButtons.Left Then Exit Sub
+        If zoomingNow Then
+            DrawZoomRect(chart)
+            zoomRect = Rectangle.FromLTRB(Math.Min(zoomRect.Left, zoomRect.Right), Math.Min(zoomRect.Top, zoomRect.Bottom),
+                                          Math.Max(zoomRect.Left, zoomRect.Right), Math.Max(zoomRect.Top, zoomRect.Bottom))
+            ZoomInToZoomRect(chart)
+        End If
+        zoomingNow = False
+        panningNow = False
+        chart.Tag.zoomingAllowed = False
+        chart.Tag.panningAllowed = False
+        chart.Cursor = Cursors.Default
+    End Sub
+
     Private Sub Chart_MouseLeave(chart As Object, e As System.EventArgs)
         On Error Resume Next
         If chart.Tag.showingCross Then

@@ -209,7 +209,7 @@ Partial Class Form05_FoilGeo
         Me.cht_Foil.Size = New System.Drawing.Size(722, 306)
         Me.cht_Foil.TabIndex = 0
         Me.cht_Foil.TabStop = False
-        AddHandler Me.cht_Foil.DoubleClick, AddressOf Me.HandleChart1DoubleClick
+        AddHandler Me.cht_Foil.DoubleClick, AddressOf Me.Chart1DoubleClick
         AddHandler Me.cht_Foil.MouseDown, AddressOf Me.Chart1MouseDown
         AddHandler Me.cht_Foil.MouseEnter, AddressOf Me.Chart1MouseEnter
         AddHandler Me.cht_Foil.MouseMove, AddressOf Me.Chart1MouseMove
@@ -1348,4 +1348,83 @@ Partial Class Form05_FoilGeo
         Me.ResumeLayout(False)
 
     End Sub
+    'Form overrides dispose to clean up the component list.
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend btn_LoadFoil As System.Windows.Forms.Button
+    Friend btn_NacaFoil As System.Windows.Forms.Button
+    Friend btn_PolarMake As System.Windows.Forms.Button
+    Friend ckb_ShowCPgraph As System.Windows.Forms.CheckBox
+    Friend btn_SaveFoil As System.Windows.Forms.Button
+    Friend btn_ApplyChanges As System.Windows.Forms.Button
+    Friend lbl_01 As System.Windows.Forms.Label
+    Friend lbl_02 As System.Windows.Forms.Label
+    Friend lbl_03 As System.Windows.Forms.Label
+    Friend lbl_04 As System.Windows.Forms.Label
+    Friend lbl_05 As System.Windows.Forms.Label
+    Friend btn_AddFlap As System.Windows.Forms.Button
+    Friend btn_Derotate As System.Windows.Forms.Button
+    Friend btn_Unit As System.Windows.Forms.Button
+    Friend btn_Smooth As System.Windows.Forms.Button
+    Friend btn_MixFoils As System.Windows.Forms.Button
+    Friend lbl_06 As System.Windows.Forms.Label
+    Friend lbl_07 As System.Windows.Forms.Label
+    Friend lbl_08 As System.Windows.Forms.Label
+    Friend lbl_09 As System.Windows.Forms.Label
+    Friend lbl_10 As System.Windows.Forms.Label
+    Friend lbl_11 As System.Windows.Forms.Label
+    Friend btn_FlipFoil As System.Windows.Forms.Button
+    Friend btn_ResetFoil As System.Windows.Forms.Button
+    Friend btn_SaveDxfFoil As System.Windows.Forms.Button
+    Friend grb_05 As System.Windows.Forms.GroupBox
+    Friend grb_01 As System.Windows.Forms.GroupBox
+    Friend grb_02 As System.Windows.Forms.GroupBox
+    Friend grb_03 As System.Windows.Forms.GroupBox
+    Friend ckb_RePane As System.Windows.Forms.CheckBox
+    Friend btn_ImageUp As System.Windows.Forms.Button
+    Friend btn_ImageDown As System.Windows.Forms.Button
+    Friend btn_ImageLeft As System.Windows.Forms.Button
+    Friend btn_ImageRight As System.Windows.Forms.Button
+    Friend btn_ImageZoomPlus As System.Windows.Forms.Button
+    Friend btn_ImageZoomMinus As System.Windows.Forms.Button
+    Friend grb_AdjustImage As System.Windows.Forms.GroupBox
+    Friend btn_ImageRotMinus As System.Windows.Forms.Button
+    Friend btn_ImageRotPlus As System.Windows.Forms.Button
+    Friend ckb_Ratio As System.Windows.Forms.CheckBox
+    Friend grb_04 As System.Windows.Forms.GroupBox
+    Friend btn_BackPic As System.Windows.Forms.Button
+    Friend btn_BackFoil As System.Windows.Forms.Button
+    Friend ckb_InitBL As System.Windows.Forms.CheckBox
+    Friend grb_06 As System.Windows.Forms.GroupBox
+    Friend lbl_27 As System.Windows.Forms.Label
+    Friend lbl_26 As System.Windows.Forms.Label
+    Friend lbl_25 As System.Windows.Forms.Label
+    Friend lbl_24 As System.Windows.Forms.Label
+    Friend lbl_23 As System.Windows.Forms.Label
+    Friend lbl_22 As System.Windows.Forms.Label
+    Friend lbl_21 As System.Windows.Forms.Label
+    Friend lbl_20 As System.Windows.Forms.Label
+    Friend btn_UserNote As System.Windows.Forms.Button
+    Friend btn_Pol3D As System.Windows.Forms.Button
+    Friend btn_PolarSave As System.Windows.Forms.Button
+    Friend btn_Undo As System.Windows.Forms.Button
+    Friend grb_MixFoils As System.Windows.Forms.GroupBox
+    Friend btn_MixFoils_lbl2 As System.Windows.Forms.Label
+    Friend btn_MixFoils_lbl1 As System.Windows.Forms.Label
+    Friend btn_MixFoils_Load2 As System.Windows.Forms.Button
+    Friend btn_Set As System.Windows.Forms.Button
+    Friend rbt_Spline As System.Windows.Forms.RadioButton
+    Friend rbt_Lines As System.Windows.Forms.RadioButton
+    Friend ckb_DXFtext As System.Windows.Forms.CheckBox
 End Class

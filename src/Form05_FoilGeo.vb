@@ -73,6 +73,18 @@ Partial Class Form05_FoilGeo
                                      "Processus terminé, mais certaines polaires sont incomplètes ou vides." & vbLf & "Essayez de modifier le profil et/ou les paramètres de soufflage."}
     Dim imgScale As Single = 1.0F
     Dim Ratio As Integer = 1
+    ''' <summary>
+    ''' Background picture: the imported image, its shift and rotation, and the image drawn.
+    ''' </summary>
+    Dim imgDecX As Single
+    Dim imgDecY As Single
+    Dim imgRot As Single
+    Dim img As Bitmap
+    Dim bmp As Bitmap
+    Dim ShowPic As Boolean
+    Dim KeepPointSelected As Boolean
+    Dim contextMenuStrip1 As ContextMenuStrip
+    Dim InitialSize As Size
 
     Public Sub New()
         ' This call is required by the designer.

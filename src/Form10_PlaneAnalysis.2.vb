@@ -178,20 +178,20 @@ Partial Public Class Form10_PlaneAnalysis
                     ' Tail coefficients are multiplied by w(3).S2(0) / w(1).S2(0) so they share
                     ' the wing's divisor. For example, a tail Cd of 0.02 with 0.1 against 0.5
                     ' plots as 0.004.
-                    cht_PlaneSpeed_DragRCl.Series.Item("Tail_Drag_foil").Points.AddXY(.Cl_L, .Wings(3).Cd_L * Planes(1).w(3).S2(0) / Planes(1).w(1).S2(0))
-                    cht_PlaneSpeed_DragRCl.Series.Item("Tail_Drag_induced").Points.AddXY(.Cl_L, .Wings(3).Cdi_L * Planes(1).w(3).S2(0) / Planes(1).w(1).S2(0))
+                    cht_PlaneSpeed_DragRCl.Series.Item("Tail_Drag_foil").Points.AddXY(.Cl_L, .Wings(3).Cd_L * Planes(1).Wings(3).PanelAreas2(0) / Planes(1).Wings(1).PanelAreas2(0))
+                    cht_PlaneSpeed_DragRCl.Series.Item("Tail_Drag_induced").Points.AddXY(.Cl_L, .Wings(3).Cdi_L * Planes(1).Wings(3).PanelAreas2(0) / Planes(1).Wings(1).PanelAreas2(0))
                     'fin drag
-                    cht_PlaneSpeed_DragRCl.Series.Item("Fin_Drag").Points.AddXY(.Cl_L, (.Wings(4).Cdtot_L * Planes(1).w(4).S2(0) / Planes(1).w(1).S2(0)) * If(Planes(1).w(4).Ypos <> 0, 2, 1))
+                    cht_PlaneSpeed_DragRCl.Series.Item("Fin_Drag").Points.AddXY(.Cl_L, (.Wings(4).Cdtot_L * Planes(1).Wings(4).PanelAreas2(0) / Planes(1).Wings(1).PanelAreas2(0)) * If(Planes(1).Wings(4).Ypos <> 0, 2, 1))
                     ' The fuselage Cd is rescaled the same way, by f(1).S / w(1).S2(0).
-                    cht_PlaneSpeed_DragRCl.Series.Item("Fuse_Drag").Points.AddXY(.Cl_L, .Fuselages(1).Cd * Planes(1).f(1).S / Planes(1).w(1).S2(0))
+                    cht_PlaneSpeed_DragRCl.Series.Item("Fuse_Drag").Points.AddXY(.Cl_L, .Fuselages(1).Cd * Planes(1).Fuselages(1).SurfaceArea / Planes(1).Wings(1).PanelAreas2(0))
                 Else
                     cht_PlaneSpeed_DragRCl.Series.Item("Wing_Drag_foil").Points.AddXY(.Cl_N, .Wings(1).Cd_N)
                     cht_PlaneSpeed_DragRCl.Series.Item("Wing_Drag_induced").Points.AddXY(.Cl_N, .Wings(1).Cdi_N)
-                    cht_PlaneSpeed_DragRCl.Series.Item("Tail_Drag_foil").Points.AddXY(.Cl_N, .Wings(3).Cd_N * Planes(1).w(3).S2(0) / Planes(1).w(1).S2(0))
-                    cht_PlaneSpeed_DragRCl.Series.Item("Tail_Drag_induced").Points.AddXY(.Cl_N, .Wings(3).Cdi_N * Planes(1).w(3).S2(0) / Planes(1).w(1).S2(0))
+                    cht_PlaneSpeed_DragRCl.Series.Item("Tail_Drag_foil").Points.AddXY(.Cl_N, .Wings(3).Cd_N * Planes(1).Wings(3).PanelAreas2(0) / Planes(1).Wings(1).PanelAreas2(0))
+                    cht_PlaneSpeed_DragRCl.Series.Item("Tail_Drag_induced").Points.AddXY(.Cl_N, .Wings(3).Cdi_N * Planes(1).Wings(3).PanelAreas2(0) / Planes(1).Wings(1).PanelAreas2(0))
                     'fin drag
-                    cht_PlaneSpeed_DragRCl.Series.Item("Fin_Drag").Points.AddXY(.Cl_N, (.Wings(4).Cdtot_N * Planes(1).w(4).S2(0) / Planes(1).w(1).S2(0)) * If(Planes(1).w(4).Ypos <> 0, 2, 1))
-                    cht_PlaneSpeed_DragRCl.Series.Item("Fuse_Drag").Points.AddXY(.Cl_N, .Fuselages(1).Cd * Planes(1).f(1).S / Planes(1).w(1).S2(0))
+                    cht_PlaneSpeed_DragRCl.Series.Item("Fin_Drag").Points.AddXY(.Cl_N, (.Wings(4).Cdtot_N * Planes(1).Wings(4).PanelAreas2(0) / Planes(1).Wings(1).PanelAreas2(0)) * If(Planes(1).Wings(4).Ypos <> 0, 2, 1))
+                    cht_PlaneSpeed_DragRCl.Series.Item("Fuse_Drag").Points.AddXY(.Cl_N, .Fuselages(1).Cd * Planes(1).Fuselages(1).SurfaceArea / Planes(1).Wings(1).PanelAreas2(0))
                 End If
 
             End With
@@ -268,19 +268,19 @@ Partial Public Class Form10_PlaneAnalysis
                 If cbb_PlaneLift_DragRV.SelectedIndex = 0 Then
                     cht_PlaneLift_DragRV.Series.Item("Wing_Drag_foil").Points.AddXY(.Speed * init.SpeedCoeff, .Wings(1).Cd_L)
                     cht_PlaneLift_DragRV.Series.Item("Wing_Drag_induced").Points.AddXY(.Speed * init.SpeedCoeff, .Wings(1).Cdi_L)
-                    cht_PlaneLift_DragRV.Series.Item("Tail_Drag_foil").Points.AddXY(.Speed * init.SpeedCoeff, .Wings(3).Cd_L * Planes(1).w(3).S2(0) / Planes(1).w(1).S2(0))
-                    cht_PlaneLift_DragRV.Series.Item("Tail_Drag_induced").Points.AddXY(.Speed * init.SpeedCoeff, .Wings(3).Cdi_L * Planes(1).w(3).S2(0) / Planes(1).w(1).S2(0))
+                    cht_PlaneLift_DragRV.Series.Item("Tail_Drag_foil").Points.AddXY(.Speed * init.SpeedCoeff, .Wings(3).Cd_L * Planes(1).Wings(3).PanelAreas2(0) / Planes(1).Wings(1).PanelAreas2(0))
+                    cht_PlaneLift_DragRV.Series.Item("Tail_Drag_induced").Points.AddXY(.Speed * init.SpeedCoeff, .Wings(3).Cdi_L * Planes(1).Wings(3).PanelAreas2(0) / Planes(1).Wings(1).PanelAreas2(0))
                     'fin drag
-                    cht_PlaneLift_DragRV.Series.Item("Fin_Drag").Points.AddXY(.Speed * init.SpeedCoeff, (.Wings(4).Cdtot_L * Planes(1).w(4).S2(0) / Planes(1).w(1).S2(0)) * If(Planes(1).w(4).Ypos <> 0, 2, 1))
-                    cht_PlaneLift_DragRV.Series.Item("Fuse_Drag").Points.AddXY(.Speed * init.SpeedCoeff, .Fuselages(1).Cd * Planes(1).f(1).S / Planes(1).w(1).S2(0))
+                    cht_PlaneLift_DragRV.Series.Item("Fin_Drag").Points.AddXY(.Speed * init.SpeedCoeff, (.Wings(4).Cdtot_L * Planes(1).Wings(4).PanelAreas2(0) / Planes(1).Wings(1).PanelAreas2(0)) * If(Planes(1).Wings(4).Ypos <> 0, 2, 1))
+                    cht_PlaneLift_DragRV.Series.Item("Fuse_Drag").Points.AddXY(.Speed * init.SpeedCoeff, .Fuselages(1).Cd * Planes(1).Fuselages(1).SurfaceArea / Planes(1).Wings(1).PanelAreas2(0))
                 Else
                     cht_PlaneLift_DragRV.Series.Item("Wing_Drag_foil").Points.AddXY(.Speed * init.SpeedCoeff, .Wings(1).Cd_N)
                     cht_PlaneLift_DragRV.Series.Item("Wing_Drag_induced").Points.AddXY(.Speed * init.SpeedCoeff, .Wings(1).Cdi_N)
-                    cht_PlaneLift_DragRV.Series.Item("Tail_Drag_foil").Points.AddXY(.Speed * init.SpeedCoeff, .Wings(3).Cd_N * Planes(1).w(3).S2(0) / Planes(1).w(1).S2(0))
-                    cht_PlaneLift_DragRV.Series.Item("Tail_Drag_induced").Points.AddXY(.Speed * init.SpeedCoeff, .Wings(3).Cdi_N * Planes(1).w(3).S2(0) / Planes(1).w(1).S2(0))
+                    cht_PlaneLift_DragRV.Series.Item("Tail_Drag_foil").Points.AddXY(.Speed * init.SpeedCoeff, .Wings(3).Cd_N * Planes(1).Wings(3).PanelAreas2(0) / Planes(1).Wings(1).PanelAreas2(0))
+                    cht_PlaneLift_DragRV.Series.Item("Tail_Drag_induced").Points.AddXY(.Speed * init.SpeedCoeff, .Wings(3).Cdi_N * Planes(1).Wings(3).PanelAreas2(0) / Planes(1).Wings(1).PanelAreas2(0))
                     'fin drag
-                    cht_PlaneLift_DragRV.Series.Item("Fin_Drag").Points.AddXY(.Speed * init.SpeedCoeff, (.Wings(4).Cdtot_N * Planes(1).w(4).S2(0) / Planes(1).w(1).S2(0)) * If(Planes(1).w(4).Ypos <> 0, 2, 1))
-                    cht_PlaneLift_DragRV.Series.Item("Fuse_Drag").Points.AddXY(.Speed * init.SpeedCoeff, .Fuselages(1).Cd * Planes(1).f(1).S / Planes(1).w(1).S2(0))
+                    cht_PlaneLift_DragRV.Series.Item("Fin_Drag").Points.AddXY(.Speed * init.SpeedCoeff, (.Wings(4).Cdtot_N * Planes(1).Wings(4).PanelAreas2(0) / Planes(1).Wings(1).PanelAreas2(0)) * If(Planes(1).Wings(4).Ypos <> 0, 2, 1))
+                    cht_PlaneLift_DragRV.Series.Item("Fuse_Drag").Points.AddXY(.Speed * init.SpeedCoeff, .Fuselages(1).Cd * Planes(1).Fuselages(1).SurfaceArea / Planes(1).Wings(1).PanelAreas2(0))
                 End If
 
             End With
@@ -460,7 +460,7 @@ Partial Public Class Form10_PlaneAnalysis
         Planes(1).PerfsSettings.Weight = Val(mtb_PlaneWeight1.Text)
 
         ' For example, a weight of 1.5 and a w(1).S2(0) of 0.3 give Math.Round(5000) = 5000.
-        Dim W As Single = Math.Round(1000 * Planes(1).PerfsSettings.Weight / Planes(1).w(1).S2(0))
+        Dim W As Single = Math.Round(1000 * Planes(1).PerfsSettings.Weight / Planes(1).Wings(1).PanelAreas2(0))
         ' An infinite result, which comes from a zero divisor with a nonzero weight, shows "-"
         ' instead of a number.
         lbl_WingLoad1.Text = If(Double.IsInfinity(W) = False, W, "-")
@@ -474,10 +474,10 @@ Partial Public Class Form10_PlaneAnalysis
     Friend Sub CalcStaticMargin()
         ' Margin in percent is 100 * (XFtot - CG) / CMA2(0), rounded to one decimal. For example,
         ' XFtot 120, CG 100 and CMA2(0) 200 give 10.
-        lbl_StaticMargin.Text = Math.Round(100 * ((Planes(1).XFtot - Val(mtb_CGposmm.Text)) / Planes(1).w(1).CMA2(0)), 1)
-        ' pcXCG is built from the label's rounded text rather than the unrounded value. With
+        lbl_StaticMargin.Text = Math.Round(100 * ((Planes(1).XFtot - Val(mtb_CGposmm.Text)) / Planes(1).Wings(1).MeanAerodynamicChords2(0)), 1)
+        ' CgPercent is built from the label's rounded text rather than the unrounded value. With
         ' pcXFtot 0.35 and a margin of 10, it becomes 35 - 10 = 25.
-        Planes(1).pcXCG = 100 * Planes(1).pcXFtot - CSng(lbl_StaticMargin.Text)
+        Planes(1).CgPercent = 100 * Planes(1).pcXFtot - CSng(lbl_StaticMargin.Text)
     End Sub
 
 End Class

@@ -2854,4 +2854,66 @@ Partial Class Form10_PlaneAnalysis
 
     End Sub
     
+    'Form overrides dispose to clean up the component list.
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend lbl_12 As System.Windows.Forms.Label
+    Friend lbl_10 As System.Windows.Forms.Label
+    Friend lbl_01 As System.Windows.Forms.Label
+    Friend lbl_03 As System.Windows.Forms.Label
+    Friend mtb_WingSpeed As System.Windows.Forms.MaskedTextBox
+    Friend mtb_rho As System.Windows.Forms.MaskedTextBox
+    Friend tab1 As System.Windows.Forms.TabPage
+    Friend pnl_01 As System.Windows.Forms.Panel
+    Friend rbt_Tail As System.Windows.Forms.RadioButton
+    Friend rbt_Wing As System.Windows.Forms.RadioButton
+    Friend tab2 As System.Windows.Forms.TabPage
+    Friend pnl_02 As System.Windows.Forms.Panel
+    Friend btn_ExportPerfsXML_Speed As System.Windows.Forms.Button
+    Friend btn_ExportPerfCSV_Speed As System.Windows.Forms.Button
+    Friend mtb_PlaneSpeed As System.Windows.Forms.MaskedTextBox
+    Friend lbl_11 As System.Windows.Forms.Label
+    Friend tab3 As System.Windows.Forms.TabPage
+    Friend cbb_RollAngle As System.Windows.Forms.ComboBox
+    Friend lbl_18 As System.Windows.Forms.Label
+    Friend pnl_03 As System.Windows.Forms.Panel
+    Friend btn_ExportPerfsXML_Weight As System.Windows.Forms.Button
+    Friend btn_ExportPerfCSV_Weight As System.Windows.Forms.Button
+    Friend lbl_13 As System.Windows.Forms.Label
+    Friend tab4 As System.Windows.Forms.TabPage
+    Friend spl_01 As System.Windows.Forms.Label
+    Friend pnl_04 As System.Windows.Forms.Panel
+    Friend btn_ExportPerfsXML_Climb As System.Windows.Forms.Button
+    Friend cbb_Throttle As System.Windows.Forms.ComboBox
+    Friend lbl_17 As System.Windows.Forms.Label
+    Friend cbb_PowerPlantQty As System.Windows.Forms.ComboBox
+    Friend lbl_16 As System.Windows.Forms.Label
+    Friend btn_ExportPerfsCSV_Climb As System.Windows.Forms.Button
+    Friend btn_ExportPerfCSV_Level As System.Windows.Forms.Button
+    Friend cbb_Resolution As System.Windows.Forms.ComboBox
+    Friend pgb_ClimbRate As System.Windows.Forms.ProgressBar
+    Friend btn_SolveClimb As System.Windows.Forms.Button
+    Friend lbl_15 As System.Windows.Forms.Label
+    Friend lbl_14 As System.Windows.Forms.Label
+    Friend btn_RunAnalysis As System.Windows.Forms.Button
+    Friend txb_AlphaStep As System.Windows.Forms.TextBox
+    Friend txb_AlphaMax As System.Windows.Forms.TextBox
+    Friend txb_AlphaMin As System.Windows.Forms.TextBox
+    Friend lbl_06 As System.Windows.Forms.Label
+    Friend lbl_05 As System.Windows.Forms.Label
+    Friend lbl_04 As System.Windows.Forms.Label
+    Friend ckb_AutoUpdate As System.Windows.Forms.CheckBox
+    Friend lbl_02 As System.Windows.Forms.Label
+    Friend btn_UserNote As System.Windows.Forms.Button
 End Class

@@ -339,7 +339,7 @@ Partial Public Class Form10_PlaneAnalysis
         ' assignment below therefore do not compute with half-loaded settings.
         SkipChange = True
 
-        With Planes(1).mt(1)
+        With Planes(1).Motors(1)
             cbb_PowerPlantQty.Text = .Qty
             cbb_Throttle.Text = .Throttle
         End With
@@ -377,7 +377,7 @@ Partial Public Class Form10_PlaneAnalysis
 
     Friend Sub PerfsSave()
 
-        With Planes(1).mt(1)
+        With Planes(1).Motors(1)
             .Qty = Val(cbb_PowerPlantQty.Text)
             .Throttle = Val(cbb_Throttle.Text)
         End With
@@ -500,18 +500,18 @@ Partial Public Class Form10_PlaneAnalysis
 
         ' Rpm values are scaled by the throttle percentage. For example, 10000 rpm at 60 % gives
         ' 6000.
-        Dim N0 As Single = Planes(1).mt(1).GearedNoLoadRpm * Planes(1).mt(1).Throttle / 100
-        Dim N1 As Single = Planes(1).mt(1).GearedRpm * Planes(1).mt(1).Throttle / 100
+        Dim N0 As Single = Planes(1).Motors(1).GearedNoLoadRpm * Planes(1).Motors(1).Throttle / 100
+        Dim N1 As Single = Planes(1).Motors(1).GearedRpm * Planes(1).Motors(1).Throttle / 100
 
-        Planes(1).pp(1).CalcPerf(N0, N1, 0, Planes(1).PerfsSettings.Rho)
-        Planes(1).mt(1).CurrentStep = Planes(1).mt(1).Current
-        Planes(1).mt(1).CalcEta()
+        Planes(1).Propellers(1).CalcPerf(N0, N1, 0, Planes(1).PerfsSettings.Rho)
+        Planes(1).Motors(1).CurrentStep = Planes(1).Motors(1).Current
+        Planes(1).Motors(1).CalcEta()
         ' This is the reference current at zero airspeed. It is used as the divisor when scaling
         ' the current of each accepted point.
-        Dim Ir As Single = Planes(1).pp(1).Pin / Planes(1).mt(1).Efficiency / Planes(1).mt(1).Voltage
+        Dim Ir As Single = Planes(1).Propellers(1).Pin / Planes(1).Motors(1).Efficiency / Planes(1).Motors(1).Voltage
 
         Dim Tx As Single
-        Dim Vx00 As Single = 0.9 * Planes(1).pp(1).V0T  '0.9 pour que ça converge toujours
+        Dim Vx00 As Single = 0.9 * Planes(1).Propellers(1).ReducedStaticSpeed  '0.9 pour que ça converge toujours
         Dim VxT As Single
         Dim VzT As Single
         Dim Mrpm As Single = 0
@@ -542,13 +542,13 @@ Partial Public Class Form10_PlaneAnalysis
 
                 Try
                     Planes(1).CalcPlanePerfs("Climb", MotorSpeed, Fx, 0)
-                    Planes(1).pp(1).CalcPerf(N0, N1, MotorSpeed, Planes(1).PerfsSettings.Rho)
+                    Planes(1).Propellers(1).CalcPerf(N0, N1, MotorSpeed, Planes(1).PerfsSettings.Rho)
                     MethV = Planes(1).PerfsDatas3_(0).D_L
                     ' This is the force the thrust has to match: drag plus the weight component
                     ' along the path (mass × 9.81 × sin γ).
                     Pin = Planes(1).PerfsDatas3_(0).D_L + Planes(1).PerfsSettings.Weight * 9.81 * Math.Sin(FinalAngle * Math.PI / 180)
                     ' Total thrust is the thrust of one propeller times the motor count.
-                    Tx = Planes(1).pp(1).T * Planes(1).mt(1).Qty
+                    Tx = Planes(1).Propellers(1).Thrust * Planes(1).Motors(1).Qty
                 Catch
                     ' Any failure in the calculations ends the whole sweep after the current step.
                     StopCalc = True
@@ -560,10 +560,10 @@ Partial Public Class Form10_PlaneAnalysis
                     ' Na = 100 allows 5 %.
                     If Math.Abs((Tx - Pin) / Pin) < 5 / Na Then
 
-                        Dim I As Single = Planes(1).pp(1).Pin / Planes(1).mt(1).Efficiency / Planes(1).mt(1).Voltage
+                        Dim I As Single = Planes(1).Propellers(1).Pin / Planes(1).Motors(1).Efficiency / Planes(1).Motors(1).Voltage
                         ' The current is scaled from the zero-speed reference Ir and by the cube
                         ' of the throttle fraction. At 50 % throttle the factor is 0.125.
-                        Dim I_ As Single = Planes(1).mt(1).Current * I / Ir * (Planes(1).mt(1).Throttle / 100) ^ 3
+                        Dim I_ As Single = Planes(1).Motors(1).Current * I / Ir * (Planes(1).Motors(1).Throttle / 100) ^ 3
 
                         ' The array grows by one slot per accepted point, and L_Qty counts the
                         ' points written in this run.
@@ -573,11 +573,11 @@ Partial Public Class Form10_PlaneAnalysis
                         Planes(1).PerfsDatas3(L_Qty).MotorProp.Vz = VzT
                         Planes(1).PerfsDatas3(L_Qty).MotorProp.Ga = FinalAngle
                         Planes(1).PerfsDatas3(L_Qty).MotorProp.T = Tx
-                        Planes(1).PerfsDatas3(L_Qty).MotorProp.N = Planes(1).pp(1).N
+                        Planes(1).PerfsDatas3(L_Qty).MotorProp.N = Planes(1).Propellers(1).Rpm
                         Planes(1).PerfsDatas3(L_Qty).MotorProp.P = Tx * MotorSpeed
                         ' The propeller diameter in inches is converted to metres, then multiplied
                         ' by π × rpm / 60. A 10-inch propeller at 9000 rpm gives about 119.7 m/s.
-                        Planes(1).PerfsDatas3(L_Qty).MotorProp.S = Planes(1).pp(1).D * 0.0254 * Math.PI * Planes(1).pp(1).N / 60
+                        Planes(1).PerfsDatas3(L_Qty).MotorProp.S = Planes(1).Propellers(1).Diameter * 0.0254 * Math.PI * Planes(1).Propellers(1).Rpm / 60
                         Planes(1).PerfsDatas3(L_Qty).MotorProp.I = I_
 
                         With Planes(1).PerfsDatas3(L_Qty).MotorProp

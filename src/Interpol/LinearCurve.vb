@@ -41,6 +41,9 @@ Public Class LinearCurve
             ' Targets run evenly from 0 to the full distance. For example, a distance of 6 with 4
             ' output points gives 0, 2, 4, 6.
             Dim xInterp() As Double = (From id In Enumerable.Range(0, fullLength + 1) Select id * deltaPerPointDist).ToArray
+            ' n * (total / n) can round above the total, which no segment reaches, so the last
+            ' target is the total itself.
+            xInterp(fullLength) = pointDist(iMax)
 
             'This values must be interpolated
             Interpolate(pointDist, xIn, xInterp, xOut)
@@ -92,7 +95,7 @@ Public Class LinearCurve
 
     ''' <summary>
     ''' xOrig must be non-decreasing and xInterp increasing, because the search resumes at the last
-    ''' matched segment. Targets beyond the last xOrig stay 0.
+    ''' matched segment. Targets beyond the last xOrig stay 0, so the last target must not pass it.
     ''' </summary>
     Private Sub Interpolate(ByVal xOrig() As Double,
                             ByVal yOrig() As Double, ByVal xInterp() As Double,

@@ -34,6 +34,9 @@ Public Class StepCurve
 
             Dim deltaPerPointDist As Double = pointDist(iMax) / fullLength
             Dim xInterp() As Double = (From id In Enumerable.Range(0, fullLength + 1) Select id * deltaPerPointDist).ToArray
+            ' n * (total / n) can round above the total, which no segment reaches, so the last
+            ' target is the total itself.
+            xInterp(fullLength) = pointDist(iMax)
 
             'This values must be interpolated
             InterpolateLinear(pointDist, xIn, xInterp, xOut)
