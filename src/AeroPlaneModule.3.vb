@@ -729,7 +729,7 @@ Partial Module AeroPlaneModule
         End Sub
 
         ''' <summary>
-        ''' Upwash at (x, y) of a planar horseshoe vortex of unit strength whose bound segment runs
+        ''' Downwash at (x, y) of a planar horseshoe vortex of unit strength whose bound segment runs
         ''' from (xa, ya) to (xb, yb) and whose legs trail downstream (x growing).
         ''' </summary>
         Private Shared Function HorseshoeWash(ByVal x As Double, ByVal y As Double, ByVal xa As Double, ByVal ya As Double,
@@ -740,7 +740,7 @@ Partial Module AeroPlaneModule
             bound /= (x - xa) * (y - yb) - (x - xb) * (y - ya)
             Dim legA As Double = (1 + (x - xa) / ra) / (ya - y)
             Dim legB As Double = (1 + (x - xb) / rb) / (yb - y)
-            Return -(bound - legA + legB) / (4 * Math.PI)
+            Return -(bound + legA - legB) / (4 * Math.PI)
         End Function
 
         ''' <summary>
