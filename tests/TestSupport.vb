@@ -75,3 +75,15 @@ Friend Module TestSupport
         Return w
     End Function
 End Module
+
+''' <summary>
+''' XFoil runs in the program's folder, with the cmd stand-in on PATH.
+''' </summary>
+Friend Module XfoilPlace
+    Friend Sub InProgramFolder()
+        Environment.CurrentDirectory = DirMyApp
+        If Not Environment.GetEnvironmentVariable("PATH").StartsWith(DirMyApp) Then
+            Environment.SetEnvironmentVariable("PATH", DirMyApp & IO.Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
+        End If
+    End Sub
+End Module
