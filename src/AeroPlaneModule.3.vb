@@ -620,12 +620,13 @@ Partial Module AeroPlaneModule
                 rhs(i) = (aGeo(i) - VLMalpha0(i) * Math.Cos(dihed(i))) * rad
             Next
             Dim gammaL() As Double = Solve(a, rhs)
-            Dim gammaN() As Double = CType(gammaL.Clone, Double())
 
-            ' Non-linear: the foil polar at the effective angle sets the circulation, relaxed until
-            ' it settles.
-            Dim clN(n), cdN(n), cmN(n), aiN(n) As Double
-            For iteration As Integer = 1 To 60
+            ' Non-linear: the lattice is solved again with each strip's zero-lift angle shifted
+            ' until its lift is the foil polar's lift at its effective angle (Alpha less the
+            ' induced angle).
+            Dim gammaN() As Double = gammaL
+            Dim clN(n), cdN(n), cmN(n), aiN(n), shift(n) As Double
+            For iteration As Integer = 1 To 40
                 Dim change As Double = 0
                 For j As Integer = 0 To n
                     aiN(j) = 0
@@ -634,11 +635,13 @@ Partial Module AeroPlaneModule
                     Next
                     FoilCoefficients(polars(panelOf(j) - 1), polars(panelOf(j)), tPanel(j), LocalReynolds(j), aGeo(j) - aiN(j) / rad,
                                      clN(j), cdN(j), cmN(j), locClmax(j))
-                    Dim target As Double = 0.5 * VLMchord(j) * span / 2 * clN(j)
-                    change = Math.Max(change, Math.Abs(target - gammaN(j)) / Math.Max(1, Math.Abs(target)))
-                    gammaN(j) += 0.3 * (target - gammaN(j))
+                    Dim gap As Double = 2 * gammaN(j) / (VLMchord(j) * span / 2) - clN(j)
+                    change = Math.Max(change, Math.Abs(gap))
+                    shift(j) += 0.7 * gap / (2 * Math.PI)
+                    rhs(j) = (aGeo(j) - VLMalpha0(j) * Math.Cos(dihed(j))) * rad - shift(j)
                 Next
                 If change < 0.0005 Then Exit For
+                gammaN = Solve(a, rhs)
             Next
 
             Dim liftL, liftN, dragL, dragN, indL, indN, momL, momN, cgL, cgN, alpha0Sum, cm0Sum As Double
