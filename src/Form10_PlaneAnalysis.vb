@@ -375,7 +375,7 @@ Partial Public Class Form10_PlaneAnalysis
 
     End Sub
 
-    Friend Sub PerfsSave()
+    Friend Function PerfsSave() As Boolean
 
         With Planes(1).Motors(1)
             .Qty = Val(cbb_PowerPlantQty.Text)
@@ -407,7 +407,7 @@ Partial Public Class Form10_PlaneAnalysis
             If CInt((.AlphaMax - .AlphaMin) / .AlphaStep) < 4 Then
                 MsgBox(txt_InvalidEnveloppe(LangIndex))
                 Cursor = Cursors.Default
-                Exit Sub
+                Return False
             End If
 
             ' A zero air density is replaced by 1.2, both in the settings and in the box.
@@ -416,7 +416,8 @@ Partial Public Class Form10_PlaneAnalysis
                 .Rho = 1.2
             End If
         End With
-    End Sub
+        Return True
+    End Function
 
     Friend Sub PerfsCalc(ByVal ForceUpdate As Boolean)
 
@@ -437,7 +438,7 @@ Partial Public Class Form10_PlaneAnalysis
 
         Cursor = Cursors.WaitCursor
         ' Settings must be copied into Planes(1) before any calculation reads them.
-        PerfsSave()
+        If Not PerfsSave() Then Exit Sub
 
         ' Climb is never computed here, only through SolveClimb.
         Select Case tabControl1.SelectedIndex

@@ -240,7 +240,7 @@ Module XfoilCommands
         PrintLine(1, "")
         PrintLine(1, "PANE")
         PrintLine(1, "PPAR")
-        PrintLine(1, "N " & foil(1).nbPts)
+        PrintLine(1, "N " & foil(1).nbPts + 1)
         PrintLine(1, "P 2")
         PrintLine(1, "")
         PrintLine(1, "")
@@ -369,7 +369,7 @@ Module XfoilCommands
     End Sub
 
     ' Compute Boundary Layer
-    Public Sub XfoilBoudaryLayerGeneration(ByVal FoilName As String, ByVal Reynolds As Integer, ByVal nCrit As Integer, ByVal XtrTop As Integer, ByVal XtrBot As Integer, ByVal Alpha As Integer)
+    Public Sub XfoilBoudaryLayerGeneration(ByVal FoilName As String, ByVal Reynolds As Integer, ByVal nCrit As Integer, ByVal XtrTop As Integer, ByVal XtrBot As Integer, ByVal Alpha As Single)
         CleanXfoil()
         FileOpen(1, "CMD_XFOIL.txt", OpenMode.Output)
         PrintLine(1, "PLOP")

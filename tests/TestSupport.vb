@@ -19,12 +19,25 @@ Friend Module TestSupport
     ''' caption) is recorded, then the window is closed.
     ''' </summary>
     Friend Function Answering(ByVal action As Action) As List(Of String)
+        Return AnsweringFile(Nothing, action)
+    End Function
+
+    ''' <summary>
+    ''' As Answering, and a file dialog gets the given file name, then Open or Save.
+    ''' </summary>
+    Friend Function AnsweringFile(ByVal fileName As String, ByVal action As Action) As List(Of String)
         Dim seen As New List(Of String)
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick,
             Sub()
                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                    If f.Modal Then
+                    Dim nameBox As ComboBox = GetAllControls(f).OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                    Dim accept As Button = GetAllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Text = "Open" OrElse b.Text = "Save")
+                    If f.Modal AndAlso fileName IsNot Nothing AndAlso nameBox IsNot Nothing AndAlso accept IsNot Nothing Then
+                        seen.Add(f.Text)
+                        nameBox.Text = fileName
+                        accept.PerformClick()
+                    ElseIf f.Modal Then
                         Dim text As FieldInfo = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                         seen.Add(If(text Is Nothing, f.Text, CStr(text.GetValue(f))))
                         f.Close()
@@ -85,5 +98,16 @@ Friend Module XfoilPlace
         If Not Environment.GetEnvironmentVariable("PATH").StartsWith(DirMyApp) Then
             Environment.SetEnvironmentVariable("PATH", DirMyApp & IO.Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
         End If
+    End Sub
+End Module
+
+''' <summary>
+''' The shipped plane, opened as File > Open plane opens it.
+''' </summary>
+Friend Module ShippedPlane
+    Friend Sub OpenTrainer()
+        Dim seen As List(Of String) = AnsweringFile(IO.Path.Combine(DirMyPlanes.Replace("\", "/"), "Trainer.xml"),
+                                                    Sub() Planes(1) = MyPlane.Load())
+        Planes(1).Calc()
     End Sub
 End Module
