@@ -111,7 +111,7 @@ Public Class PlaneAnalysisTests
         Using f As Form10_PlaneAnalysis = RunTab(1)
             Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "speed.csv")
             IO.File.Delete(path)
-            AnsweringFile(path, Sub() Planes(1).ExportPlanePerfsCSV("FixedSpeed"))
+            Answering(Sub() Planes(1).ExportPlanePerfsCSV("FixedSpeed"), path)
             Dim lines() As String = IO.File.ReadAllLines(path)
             Assert.StartsWith("File(s);Analysis", lines(0))
             Assert.StartsWith("Trainer.xml;FixedSpeed 12.0 m/s", lines(1))

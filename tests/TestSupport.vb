@@ -15,31 +15,26 @@ Friend Module TestSupport
     End Sub
 
     ''' <summary>
-    ''' Runs the action while a timer answers each modal window it opens: the window's message (or
-    ''' caption) is recorded, then the window is closed.
+    ''' Runs the action while a timer answers each modal window it opens. A file dialog gets reply
+    ''' as its file name, then Open or Save; a window with a text box gets reply, then OK; any other
+    ''' window (a message) is closed. The message or caption of each window is returned.
     ''' </summary>
-    Friend Function Answering(ByVal action As Action) As List(Of String)
-        Return AnsweringFile(Nothing, action)
-    End Function
-
-    ''' <summary>
-    ''' As Answering, and a file dialog gets the given file name, then Open or Save.
-    ''' </summary>
-    Friend Function AnsweringFile(ByVal fileName As String, ByVal action As Action) As List(Of String)
+    Friend Function Answering(ByVal action As Action, Optional ByVal reply As String = Nothing) As List(Of String)
         Dim seen As New List(Of String)
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick,
             Sub()
-                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                    Dim nameBox As ComboBox = GetAllControls(f).OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-                    Dim accept As Button = GetAllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Text = "Open" OrElse b.Text = "Save")
-                    If f.Modal AndAlso fileName IsNot Nothing AndAlso nameBox IsNot Nothing AndAlso accept IsNot Nothing Then
-                        seen.Add(f.Text)
-                        nameBox.Text = fileName
+                For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(w) w.Modal).ToList
+                    Dim controls As List(Of Control) = GetAllControls(f).ToList
+                    Dim nameBox As ComboBox = controls.OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                    Dim textBox As TextBox = controls.OfType(Of TextBox).FirstOrDefault(Function(t) Not t.ReadOnly)
+                    Dim accept As Button = controls.OfType(Of Button).FirstOrDefault(Function(b) {"Open", "Save", "OK"}.Contains(b.Text))
+                    Dim text As FieldInfo = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                    seen.Add(If(text Is Nothing, f.Text, CStr(text.GetValue(f))))
+                    If reply IsNot Nothing AndAlso accept IsNot Nothing AndAlso (nameBox IsNot Nothing OrElse textBox IsNot Nothing) Then
+                        If nameBox IsNot Nothing Then nameBox.Text = reply Else textBox.Text = reply
                         accept.PerformClick()
-                    ElseIf f.Modal Then
-                        Dim text As FieldInfo = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                        seen.Add(If(text Is Nothing, f.Text, CStr(text.GetValue(f))))
+                    Else
                         f.Close()
                     End If
                 Next
@@ -106,8 +101,7 @@ End Module
 ''' </summary>
 Friend Module ShippedPlane
     Friend Sub OpenTrainer()
-        Dim seen As List(Of String) = AnsweringFile(IO.Path.Combine(DirMyPlanes.Replace("\", "/"), "Trainer.xml"),
-                                                    Sub() Planes(1) = MyPlane.Load())
+        Answering(Sub() Planes(1) = MyPlane.Load(), IO.Path.Combine(DirMyPlanes.Replace("\", "/"), "Trainer.xml"))
         Planes(1).Calc()
     End Sub
 End Module

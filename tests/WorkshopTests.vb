@@ -1,0 +1,123 @@
+Imports System.Reflection
+Imports System.Windows.Forms.DataVisualization.Charting
+
+''' <summary>
+''' The airfoil workshop's jobs, through the window's own handlers, XFoil included.
+''' </summary>
+Public Class WorkshopTests
+
+    Private ReadOnly Workshop As Form05_FoilGeo
+
+    Public Sub New()
+        FreshConfig()
+        InProgramFolder()
+        Workshop = New Form05_FoilGeo
+        Workshop.Show()
+    End Sub
+
+    Private Function Member(Of T)(ByVal name As String) As T
+        Return CType(GetType(Form05_FoilGeo).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Workshop), T)
+    End Function
+
+    ''' <summary>
+    ''' Runs a handler of the window, answering its dialogs with reply.
+    ''' </summary>
+    Private Function Run(ByVal handler As String, Optional ByVal reply As String = Nothing, Optional ByVal e As EventArgs = Nothing) As List(Of String)
+        Dim method As MethodInfo = GetType(Form05_FoilGeo).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim args() As Object = If(method.GetParameters.Length = 0, Nothing, If(method.GetParameters.Length = 1, {e}, {Workshop, If(e, EventArgs.Empty)}))
+        Return Answering(Sub() method.Invoke(Workshop, args), reply)
+    End Function
+
+    Private ReadOnly Property Points As DataPointCollection
+        Get
+            Return Member(Of Chart)("cht_Foil").Series("Current foil").Points
+        End Get
+    End Property
+
+    <Fact>
+    Public Sub ADatFoilLoadsIntoTheChartTheListAndTheBoxes()
+        Run("btn_LoadFoilClick", NacaDat(2, 4, 12) & ".dat")
+        Assert.Equal(81, Points.Count)
+        Assert.Equal(82, Member(Of ListBox)("ltb_FoilPoints").Items.Count)
+        Assert.InRange(Val(Member(Of TextBox)("txb_Foil_Ep").Text), 11.9, 12.1)
+        Assert.False(Member(Of Button)("btn_SaveFoil").Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub XfoilMakesANacaFoilSmoothsItAndAddsAFlap()
+        Run("btn_NacaFoilClick", "2412")
+        Assert.Equal(159, foil(1).nbPts)
+        Assert.InRange(foil(1).Ep, 11.9, 12.1)
+        Run("btn_SmoothClick")
+        Assert.Equal(159, foil(1).nbPts)
+        Dim trailingEdge As Double = foil(1).Pts(0).Y
+        ' 25 % of chord, 25° down.
+        Run("btn_AddFlapClick", "25")
+        Assert.True(foil(1).Pts(0).Y < trailingEdge - 0.01)
+    End Sub
+
+    <Fact>
+    Public Sub PolarsFillTheSevenReynoldsTablesAndTheLogThenTheCpGraphAndTheViewerOpen()
+        Run("btn_NacaFoilClick", "2412")
+        Member(Of TextBox)("txb_AlphaMin").Text = "-4.5"
+        Member(Of TextBox)("txb_AlphaStep").Text = "1"
+        Dim seen As List(Of String) = Run("btn_PolarMakeClick")
+        Assert.StartsWith("Process completed successfully", seen.Last)
+        For j As Integer = 0 To 6
+            Assert.InRange(PolarFoil(1).Data(j).Rows.Count, 12, 15)
+        Next
+        Dim cl, cd, cm, clmax As Single
+        PolarFoil(1).ClCdCm(1000000, 0, cl, cd, cm, clmax)
+        Assert.InRange(cl, 0.2, 0.3)
+        Dim log As ListBox = Member(Of ListBox)("ltb_PolData")
+        Assert.Contains(log.Items.Cast(Of String), Function(l) l.StartsWith("Alpha0 = "))
+        ' A data row of the log opens the pressure distribution of that point.
+        Dim row As Integer = log.Items.Cast(Of String).ToList.FindIndex(Function(l) l.Trim.StartsWith("2.500"))
+        Dim before As Integer = Application.OpenForms.Count
+        Answering(Sub() log.SelectedIndex = row)
+        Dim cp As Form09_CPgraph = Application.OpenForms.OfType(Of Form09_CPgraph).Last
+        Assert.True(cp.cht_Cp.Series("Upper surface").Points.Count > 50)
+        Assert.Contains("alpha 2.5", cp.Text)
+        Run("btn_Pol3DClick")
+        Dim viewer As Form08_Polar3D = Application.OpenForms.OfType(Of Form08_Polar3D).Last
+        Assert.Equal(7, viewer.cht_Polar.Series.Count)
+        Assert.All(viewer.cht_Polar.Series, Sub(s) Assert.True(s.Points.Count >= 12))
+        cp.Close()
+        viewer.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DeleteAndInsertChangeThePointCountByOne()
+        Run("btn_LoadFoilClick", NacaDat(0, 0, 12) & ".dat")
+        Member(Of ListBox)("ltb_FoilPoints").SelectedIndex = 20
+        Run("DeleteListBoxSelectedPoint")
+        Assert.Equal(79, foil(1).nbPts)
+        Assert.Equal(80, Points.Count)
+        Member(Of ListBox)("ltb_FoilPoints").SelectedIndex = 20
+        Run("InsertAfterListBoxSelectedPoint")
+        Assert.Equal(80, foil(1).nbPts)
+        Assert.Equal(81, Points.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ADragMovesThePointUnderThePointerInTheChartTheListAndTheFoil()
+        Run("btn_LoadFoilClick", NacaDat(2, 4, 12) & ".dat")
+        Dim chart As Chart = Member(Of Chart)("cht_Foil")
+        Dim area As ChartArea = chart.ChartAreas(0)
+        Dim p As DataPoint = Points(30)
+        Dim x As Integer = CInt(area.AxisX.ValueToPixelPosition(p.XValue)), y As Integer = CInt(area.AxisY.ValueToPixelPosition(p.YValues(0)))
+        Run("Chart1MouseDown", e:=New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
+        Run("Chart1MouseMove", e:=New MouseEventArgs(MouseButtons.Left, 0, x, y - 20, 0))
+        Run("Chart1MouseUp", e:=New MouseEventArgs(MouseButtons.Left, 1, x, y - 20, 0))
+        Dim moved As Double = area.AxisY.PixelPositionToValue(y - 20)
+        Assert.Equal(moved, foil(1).Pts(30).Y, 3)
+        Assert.Equal(moved, Points(30).YValues(0), 3)
+        Assert.EndsWith(FormatCoord(CSng(foil(1).Pts(30).Y)), CStr(Member(Of ListBox)("ltb_FoilPoints").Items(31)))
+    End Sub
+
+    <Fact>
+    Public Sub ANoteTypedInNotesIsKeptOnTheFoil()
+        Run("btn_UserNoteClick", "thin and fast")
+        Assert.Equal("thin and fast", foil(1).UserNote)
+    End Sub
+End Class
