@@ -73,4 +73,16 @@ Public Class WingSolverTests
         Assert.Equal(0, w.meanCl_L)
         Assert.Equal(0, w.meanCdtot_N)
     End Sub
+
+    <Fact>
+    Public Sub AWingLoadedFromAPlaneFileHasTheAreaOfTheSameWingBuiltInCode()
+        FreshConfig()
+        OpenTrainer()
+        Dim loaded As MyWing = Planes(1).Wings(1)
+        Dim built As New MyWing
+        built.Chords(0) = 220 : built.Chords(1) = 150 : built.PanelLengths(1) = 750 : built.FlapLengths(1) = 35 : built.Xrot(1) = 4
+        built.Calc()
+        Assert.Equal(built.PanelAreas2(0), loaded.PanelAreas2(0), 4)
+        Assert.Equal(2 * (220 + 150) / 2 * 750 / 10000, loaded.PanelAreas2(0), 1)
+    End Sub
 End Class
