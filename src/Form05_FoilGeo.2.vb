@@ -411,7 +411,9 @@ Partial Friend Class Form05_FoilGeo
         ' The canvas is twice the width and four times the height of the source, so the shifted,
         ' scaled and rotated image has room. Anything drawn outside the canvas is clipped.
         Dim newImg As Bitmap = New Bitmap(img.Width * 2, img.Height * 4)
-        newImg.SetResolution(img.HorizontalResolution, img.VerticalResolution)
+        ' Mono's GDI+ reports a resolution of 0 for a loaded or made-transparent picture, which
+        ' SetResolution refuses; the canvas then keeps its own.
+        If img.HorizontalResolution > 0 Then newImg.SetResolution(img.HorizontalResolution, img.VerticalResolution)
         Using canvas As Graphics = Graphics.FromImage(newImg)
             canvas.TranslateTransform(dX, dY)
             canvas.ScaleTransform(scalefactor, scalefactor)

@@ -120,4 +120,53 @@ Public Class WorkshopTests
         Run("btn_UserNoteClick", "thin and fast")
         Assert.Equal("thin and fast", foil(1).UserNote)
     End Sub
+
+    <Fact>
+    Public Sub MixingTwoFoilsBlendsThem()
+        Run("btn_MixFoilsClick")
+        Dim load As MethodInfo = GetType(Form05_FoilGeo).GetMethod("btn_MixFoilsLoad_Click", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Answering(Sub() load.Invoke(Workshop, {Member(Of Button)("btn_MixFoils_Load1"), EventArgs.Empty}), NacaDat(0, 0, 12) & ".dat")
+        Answering(Sub() load.Invoke(Workshop, {Member(Of Button)("btn_MixFoils_Load2"), EventArgs.Empty}), NacaDat(4, 4, 12) & ".dat")
+        Assert.InRange(foil(1).Camb, 1.7, 2.3)
+        Assert.InRange(foil(1).Ep, 11.5, 12.5)
+    End Sub
+
+    <Fact>
+    Public Sub GeometryChangesUnitChordAndDerotateRunThroughXfoil()
+        Run("btn_LoadFoilClick", NacaDat(2, 4, 12) & ".dat")
+        Member(Of TextBox)("txb_Foil_Ep").Text = "15"
+        Run("btn_ApplyChangesClick")
+        Assert.InRange(foil(1).Ep, 14.8, 15.2)
+        Run("btn_UnitClick")
+        Assert.Equal(1, foil(1).Pts.Max(Function(p) p.X) - foil(1).Pts.Min(Function(p) p.X), 2)
+        Run("btn_DerotateClick")
+        Assert.Equal(0, foil(1).Pts(foil(1).Pts.Length \ 2).Y, 2)
+    End Sub
+
+    <Fact>
+    Public Sub MirrorFlipsTheFoilAndUndoBringsBackTheSetOne()
+        Run("btn_LoadFoilClick", NacaDat(2, 4, 12) & ".dat")
+        Run("Btn_SetClick")
+        Run("btn_FlipFoilClick")
+        Assert.True(foil(1).Pts.Sum(Function(p) p.Y) < 0)
+        Run("btn_UndoClick")
+        Assert.True(foil(1).Pts.Sum(Function(p) p.Y) > 0)
+    End Sub
+
+    <Fact>
+    Public Sub ABackgroundFoilAndPictureShowBehindTheFoil()
+        Run("btn_LoadFoilClick", NacaDat(2, 4, 12) & ".dat")
+        Run("btn_BackFoilClick", NacaDat(0, 0, 12) & ".dat")
+        Assert.Equal(81, Member(Of Chart)("cht_Foil").Series("Background foil").Points.Count)
+        Dim png As String = IO.Path.Combine(IO.Path.GetTempPath(), "scan.png")
+        Using scan As New Bitmap(200, 100)
+            scan.Save(png)
+        End Using
+        Run("btn_BackPicClick", png)
+        Assert.Equal("MyPic", Member(Of Chart)("cht_Foil").ChartAreas(0).BackImage)
+        Assert.True(Member(Of GroupBox)("grb_AdjustImage").Visible)
+        Dim before As Image = Member(Of Chart)("cht_Foil").Images("MyPic").Image
+        Run("btn_ImageRotPlusClick")
+        Assert.NotSame(before, Member(Of Chart)("cht_Foil").Images("MyPic").Image)
+    End Sub
 End Class
