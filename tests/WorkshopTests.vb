@@ -100,6 +100,16 @@ Public Class WorkshopTests
     End Sub
 
     <Fact>
+    Public Sub AnEditedPointTakesTheTypedCoordinates()
+        Run("btn_LoadFoilClick", NacaDat(2, 4, 12) & ".dat")
+        Member(Of ListBox)("ltb_FoilPoints").SelectedIndex = 30
+        Run("UpdateListBoxSelectedPoint", "0.5000   0.0500")
+        Assert.Equal(0.5, foil(1).Pts(29).X, 4)
+        Assert.Equal(0.05, foil(1).Pts(29).Y, 4)
+        Assert.Equal(0.05, Points(29).YValues(0), 4)
+    End Sub
+
+    <Fact>
     Public Sub ADragMovesThePointUnderThePointerInTheChartTheListAndTheFoil()
         Run("btn_LoadFoilClick", NacaDat(2, 4, 12) & ".dat")
         Dim chart As Chart = Member(Of Chart)("cht_Foil")
