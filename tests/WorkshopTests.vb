@@ -100,6 +100,15 @@ Public Class WorkshopTests
     End Sub
 
     <Fact>
+    Public Sub TheWindowsControlsScaleWithIt()
+        Dim load As Button = Member(Of Button)("btn_LoadFoil")
+        Dim left As Integer = load.Left, width As Integer = load.Width
+        Workshop.Width = Workshop.Width * 2
+        Assert.InRange(load.Left, 2 * left - 2, 2 * left + 2)
+        Assert.InRange(load.Width, 2 * width - 2, 2 * width + 2)
+    End Sub
+
+    <Fact>
     Public Sub AnEditedPointTakesTheTypedCoordinates()
         Run("btn_LoadFoilClick", NacaDat(2, 4, 12) & ".dat")
         Member(Of ListBox)("ltb_FoilPoints").SelectedIndex = 30
