@@ -144,7 +144,6 @@ Partial Public Module AeroPlaneModule
 
         End Sub
 
-
         ''' <summary>
         ''' Writes the wing's outline into the plane drawing, laid out as MyFuse.WriteDXF lays out the
         ''' fuselage: top view from the span-wise leading and trailing edges (mirrored when the wing

@@ -18,7 +18,7 @@ Public Class ChartTests
     End Function
 
     <Fact>
-    Public Sub ZoomWindowThenRestoreChangeAndBringBackTheAxesAndTheImageShowsTheCurves()
+    Public Sub ZoomWindowPanAndRestoreChangeAndBringBackTheAxesAndTheImageShowsTheCurves()
         FreshConfig()
         Dim polar As New MyFoilPolar
         For i As Integer = 0 To 6
@@ -43,6 +43,15 @@ Public Class ChartTests
             Assert.False(chart.Tag.zoomingAllowed)
             Menu(chart, "3.0")
             Assert.Equal(wide, x.Maximum - x.Minimum, 6)
+            Dim low As Double = x.Minimum
+            Menu(chart, "2.0")
+            Dim shift As Double = x.PixelPositionToValue(300) - x.PixelPositionToValue(200)
+            Mouse(chart, "Down", 300, 150)
+            Mouse(chart, "Move", 200, 150)
+            Mouse(chart, "Up", 200, 150)
+            Assert.Equal(low + shift, x.Minimum, 6)
+            Assert.Equal(wide, x.Maximum - x.Minimum, 6)
+            Menu(chart, "3.0")
 
             Dim png As String = IO.Path.Combine(IO.Path.GetTempPath(), "chart.png")
             IO.File.Delete(png)
