@@ -538,8 +538,21 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Public Property LabelFormat As String = ""
         Public Property YAxisType As AxisType = AxisType.Primary
         Public Property YValuesPerPoint As Integer = 1
-        Public Property Enabled As Boolean = True
         Public ReadOnly Property Points As New DataPointCollection With {.Owner = Me}
+        Private enabled_ As Boolean = True
+
+        ''' <summary>
+        ''' A disabled series is neither painted nor hit.
+        ''' </summary>
+        Public Property Enabled As Boolean
+            Get
+                Return enabled_
+            End Get
+            Set(value As Boolean)
+                enabled_ = value
+                Invalidate()
+            End Set
+        End Property
 
         Public Sub New()
         End Sub
