@@ -12,6 +12,8 @@ Friend Module TestSupport
         init = New MyAppConfig
         init.SetDefault()
         ApplicationIU = False
+        ' Opening a plane leaves the station count of its last wing, the fin's.
+        VLMStepL_ = VLMstepList(2)
     End Sub
 
     ''' <summary>
