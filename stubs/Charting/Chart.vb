@@ -12,10 +12,8 @@ Namespace System.Windows.Forms.DataVisualization.Charting
 
     Public Enum SeriesChartType
         Point = 0
-        FastPoint = 1
         Line = 3
         Spline = 4
-        FastLine = 6
         StackedArea100 = 15
     End Enum
 
@@ -229,12 +227,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
 
     Public Class StripLine
         Public Property BorderColor As Color
-        Public Property BorderDashStyle As ChartDashStyle
-        Public Property BorderWidth As Integer = 1
-        Public Property IntervalOffset As Double
-        Public Property StripWidth As Double
-        Public Property BackColor As Color
-        Public Property Text As String = ""
     End Class
 
     Public Class Cursor
@@ -244,7 +236,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Public Property Interval As Double = 1
         Public Property LineDashStyle As ChartDashStyle = ChartDashStyle.Solid
         Public Property LineWidth As Integer = 1
-        Public Property LineColor As Color = Color.Red
 
         Public Sub SetCursorPixelPosition(ByVal point As PointF, ByVal roundToBoundary As Boolean)
             PixelPosition = point
@@ -389,7 +380,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Public Property InnerPlotPosition As New ElementPosition With {.AutoRect = AddressOf AutoInnerPlot}
         Public Property BackColor As Color = Color.White
         Public Property BorderColor As Color = Color.Black
-        Public Property BorderDashStyle As ChartDashStyle
         Public Property ShadowOffset As Integer
         Public Property BackImage As String = ""
         Public Property BackImageAlignment As ChartImageAlignmentStyle
@@ -443,7 +433,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Public Property MarkerStyle As MarkerStyle = CType(-1, MarkerStyle)
         Public Property IsEmpty As Boolean
         Public Property IsValueShownAsLabel As Boolean
-        Public Property Label As String = ""
 
         Public Sub New()
         End Sub
@@ -531,7 +520,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Public Property ChartType As SeriesChartType = SeriesChartType.Line
         Public Property Color As Color = Color.Empty
         Public Property BorderDashStyle As ChartDashStyle = ChartDashStyle.Solid
-        Public Property BorderWidth As Integer = 1
         Public Property MarkerSize As Integer = 5
         Public Property MarkerStyle As MarkerStyle = MarkerStyle.None
         Public Property IsVisibleInLegend As Boolean = True
@@ -584,8 +572,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Public ReadOnly Property Series As New SeriesCollection With {.Chart = Me}
         Public ReadOnly Property Legends As New LegendCollection With {.Chart = Me}
         Public ReadOnly Property Images As New NamedImagesCollection With {.Chart = Me}
-        Public Property BorderlineColor As Color
-        Public Property BorderlineDashStyle As ChartDashStyle
 
         Public Sub New()
             SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.UserPaint Or
@@ -701,12 +687,12 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 If Not s.Enabled OrElse Not area.Owns(s) OrElse s.Points.Count = 0 Then Continue For
                 Dim yAxis As Axis = If(s.YAxisType = AxisType.Secondary, area.AxisY2, area.AxisY)
                 Dim pts As New List(Of PointF)
-                Using pen As New Pen(SeriesColor(s), Math.Max(1, s.BorderWidth)) With {.DashStyle = DashOf(s.BorderDashStyle)}
+                Using pen As New Pen(SeriesColor(s)) With {.DashStyle = DashOf(s.BorderDashStyle)}
                     For Each p As DataPoint In s.Points
                         If p.IsEmpty Then Continue For
                         Dim pt As New PointF(CSng(area.AxisX.ValueToPixelPosition(p.XValue)), CSng(yAxis.ValueToPixelPosition(p.YValues(0))))
                         If Single.IsNaN(pt.X) OrElse Single.IsNaN(pt.Y) OrElse Math.Abs(pt.X) > 100000 OrElse Math.Abs(pt.Y) > 100000 Then Continue For
-                        If s.ChartType <> SeriesChartType.Point AndAlso s.ChartType <> SeriesChartType.FastPoint AndAlso pts.Count > 0 Then
+                        If s.ChartType <> SeriesChartType.Point AndAlso pts.Count > 0 Then
                             g.DrawLine(pen, pts(pts.Count - 1), pt)
                         End If
                         pts.Add(pt)
@@ -717,7 +703,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 For Each p As DataPoint In s.Points.Where(Function(q) Not q.IsEmpty)
                     If i >= pts.Count Then Exit For
                     Dim style As MarkerStyle = If(p.MarkerStyle >= 0, p.MarkerStyle, s.MarkerStyle)
-                    If style = MarkerStyle.None AndAlso (s.ChartType = SeriesChartType.Point OrElse s.ChartType = SeriesChartType.FastPoint) Then style = MarkerStyle.Circle
+                    If style = MarkerStyle.None AndAlso s.ChartType = SeriesChartType.Point Then style = MarkerStyle.Circle
                     Dim size As Single = If(p.MarkerSize >= 0, p.MarkerSize, s.MarkerSize)
                     If style <> MarkerStyle.None AndAlso size > 0 Then
                         Using brush As New SolidBrush(If(p.Color.IsEmpty, SeriesColor(s), p.Color))
@@ -732,7 +718,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             ' The cross of the cursors.
             For Each c As Cursor In {area.CursorX, area.CursorY}
                 If c.LineWidth > 0 AndAlso Not Single.IsNaN(c.PixelPosition.X) Then
-                    Using pen As New Pen(c.LineColor, c.LineWidth) With {.DashStyle = DashOf(c.LineDashStyle)}
+                    Using pen As New Pen(Color.Red, c.LineWidth) With {.DashStyle = DashOf(c.LineDashStyle)}
                         If c.IsX Then g.DrawLine(pen, c.PixelPosition.X, plot.Top, c.PixelPosition.X, plot.Bottom) Else g.DrawLine(pen, plot.Left, c.PixelPosition.Y, plot.Right, c.PixelPosition.Y)
                     End Using
                 End If
