@@ -546,9 +546,9 @@ Partial Module AeroPlaneModule
             Oswald_L = 0 : Oswald_N = 0 : meanAlpha0 = 0 : meanCm0 = 0
             If EndPanel = 0 OrElse PanelAreas2(0) <= 0 Then Exit Sub
 
-            ' A mirrored wing spans both halves; a single surface spans its own length from the root.
+            ' A mirrored wing spans both halves (ENV_F); a single surface spans its own length from the root.
             Dim mirrored As Boolean = Xrot(0) < 90
-            Dim span As Double = If(mirrored, 2, 1) * LESptsX_F(n)
+            Dim span As Double = ENV_F
             Dim width As Double = span / (n + 1)
             Dim sref As Double = PanelAreas2(0) * 10000
             Dim mac As Double = MeanAerodynamicChords2(0)
