@@ -299,9 +299,9 @@ Partial Public Module AeroPlaneModule
                     .ClCd_L = .Cl_L / .Cdtot_L
                     .ClCd_N = .Cl_N / .Cdtot_N
 
-                    ' Power uses Wings(1) area whichever wing is being tabulated.
-                    .Pw_L = 1 / 2 * Rho * Vitesse ^ 3 * Wings(1).PanelAreas2(0) / 100 * Wings(Wing).meanCdtot_L
-                    .Pw_N = 1 / 2 * Rho * Vitesse ^ 3 * Wings(1).PanelAreas2(0) / 100 * Wings(Wing).meanCdtot_N
+                    ' Power uses the tabulated wing's own area, on which its coefficients are given.
+                    .Pw_L = 1 / 2 * Rho * Vitesse ^ 3 * Wings(Wing).PanelAreas2(0) / 100 * Wings(Wing).meanCdtot_L
+                    .Pw_N = 1 / 2 * Rho * Vitesse ^ 3 * Wings(Wing).PanelAreas2(0) / 100 * Wings(Wing).meanCdtot_N
 
                 End With
 

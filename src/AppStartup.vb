@@ -24,6 +24,7 @@ Module AppStartup
                     End If
                     If FrmObj.Name = "Form04_Fuse" Then
                         Dim F As Form04_Fuse = FrmObj
+                        F.FuseCalc()
                     End If
                     If FrmObj.Name = "Form07_VLM" Then
                         Dim F As Form07_VLM = FrmObj

@@ -59,14 +59,18 @@ Public Class Form01_Main
 
     Friend Sub NewPlane()
         Planes(1) = New MyPlane
-        PlaneCalc()
+        FollowPlane()
     End Sub
 
     Friend Sub OpenPlane()
         Dim plane As MyPlane = MyPlane.Load()
         If plane Is Nothing Then Exit Sub
         Planes(1) = plane
-        ' The open windows follow the new plane.
+        FollowPlane()
+    End Sub
+
+    ' The open windows follow the new plane.
+    Private Sub FollowPlane()
         For Each formName As String In {"Form01_Main", "Form02_Wings", "Form03_Tail", "Form04_Fuse", "Form07_VLM"}
             FormUpdate(formName)
         Next

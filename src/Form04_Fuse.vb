@@ -12,6 +12,10 @@ Public Class Form04_Fuse
         Text = "Fuselage"
         Size = New Size(420, 200)
         Controls.Add(txb_Figures)
+        FuseCalc()
+    End Sub
+
+    Public Sub FuseCalc()
         With Planes(1).Fuselages(1)
             .Calc()
             txb_Figures.Text = String.Join(vbCrLf, {

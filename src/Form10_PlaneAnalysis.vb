@@ -61,6 +61,7 @@ Partial Public Class Form10_PlaneAnalysis
         ' below.
         SetLanguage()
         rs.FindAllControls(Me)
+        KeyPreview = True
 
         For Each ct As Chart In GetAllControls(Me).OfType(Of Chart)()
             SetChartZoomWindows(ct, True, True)
@@ -178,6 +179,13 @@ Partial Public Class Form10_PlaneAnalysis
         End If
         Return MyBase.ProcessCmdKey(msg, keyData)
     End Function
+
+    ' Mono's DoEvents hands key messages on without PreProcessMessage, so ProcessCmdKey never sees
+    ' Escape during the SolveClimb sweep; the form's key preview (KeyPreview, set in New) does.
+    Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
+        If e.KeyCode = Keys.Escape Then StopCalc = True
+        MyBase.OnKeyDown(e)
+    End Sub
 
     Private Sub SetLanguage()
 

@@ -38,6 +38,18 @@ Public Class PlaneAnalysisTests
     End Sub
 
     <Fact>
+    Public Sub TheTailsPowerIsTakenOnItsOwnArea()
+        Using f As Form10_PlaneAnalysis = RunTab(0)
+            Member(Of RadioButton)(f, "rbt_Tail").Checked = True
+            f.PerfsCalc(True)
+            Dim area As Double = Planes(1).Wings(3).PanelAreas2(0) / 100
+            For Each d As MyWingDatas In Planes(1).Taildata
+                Assert.Equal(0.5 * d.Rho * d.Speed ^ 3 * area * d.Cdtot_L, d.Pw_L, 4)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AtFixedSpeedThePlaneLiftRisesWithAlpha()
         Using f As Form10_PlaneAnalysis = RunTab(1)
             Dim data() As MyPlaneDatas = Planes(1).PerfsDatas1
@@ -75,11 +87,11 @@ Public Class PlaneAnalysisTests
             Dim full As Integer = climb.Points.Count
             Assert.True(full > 5)
             Assert.True(climb.Points.Max(Function(p) p.YValues(0)) > 1)
-            ' Escape, as the form's key processing gets it, during the next solve.
+            ' Escape, as a key press arrives, during the next solve.
             Dim escape As New Timer With {.Interval = 200}
             AddHandler escape.Tick, Sub()
                                         escape.Stop()
-                                        f.GetType.GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {New Message(), Keys.Escape})
+                                        Process.Start("xdotool", "windowfocus --sync " & f.Handle.ToInt64 & " key Escape")
                                     End Sub
             escape.Start()
             solve.Invoke(f, Nothing)

@@ -27,6 +27,23 @@ Public Class PlaneWindowsTests
     End Sub
 
     <Fact>
+    Public Sub AnOpenedOrNewPlaneReachesTheOpenWindows()
+        FreshConfig()
+        Using main As New Form01_Main, wings As New Form02_Wings, fuse As New Form04_Fuse, vlm As New Form07_VLM
+            main.Show() : wings.Show() : fuse.Show() : vlm.Show()
+            Assert.Contains("Surface area (dm2)     0.00", fuse.txb_Figures.Text)
+            Answering(Sub() main.OpenPlane(), TrainerFile)
+            Assert.Contains("Area (dm2)           27.75", wings.txb_Figures.Text)
+            Assert.Contains("Surface area (dm2)     4.66", fuse.txb_Figures.Text)
+            Assert.True(vlm.cht_Lift.Series.All(Function(s) s.Points.Count > 0))
+            main.NewPlane()
+            Assert.Contains("Area (dm2)           0.00", wings.txb_Figures.Text)
+            Assert.Contains("Surface area (dm2)     0.00", fuse.txb_Figures.Text)
+            Assert.True(vlm.cht_Lift.Series.All(Function(s) s.Points.Count = 0))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TheVlmWindowPlotsBothLiftDistributionsAndTheExportGivesTheStationsAcrossTheSpan()
         FreshConfig()
         OpenTrainer()

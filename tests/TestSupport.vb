@@ -103,7 +103,13 @@ End Module
 ''' </summary>
 Friend Module ShippedPlane
     Friend Sub OpenTrainer()
-        Answering(Sub() Planes(1) = MyPlane.Load(), IO.Path.Combine(DirMyPlanes.Replace("\", "/"), "Trainer.xml"))
+        Answering(Sub() Planes(1) = MyPlane.Load(), TrainerFile)
         Planes(1).Calc()
     End Sub
+
+    Friend ReadOnly Property TrainerFile As String
+        Get
+            Return IO.Path.Combine(DirMyPlanes.Replace("\", "/"), "Trainer.xml")
+        End Get
+    End Property
 End Module
