@@ -162,6 +162,11 @@ Partial Public Module ChartZoomPan
         AddHandler MenuItem_xMnMxIt.KeyDown, AddressOf EnterKeyPressed
         AddHandler MenuItem_yMnMxIt.KeyDown, AddressOf EnterKeyPressed
         AddHandler MenuItem_y2MnMxIt.KeyDown, AddressOf EnterKeyPressed
+        ' Mono gives Enter in a box to the drop-down, which closes and then clicks the box: a click
+        ' that finds the drop-down closed is that Enter.
+        For Each box As ToolStripTextBox In {MenuItem_xMnMxIt, MenuItem_yMnMxIt, MenuItem_y2MnMxIt}
+            AddHandler box.Click, Sub(s, e) If Not box.Owner.Visible Then EnterKeyPressed(s, New KeyEventArgs(Keys.Enter))
+        Next
         ' tt is shared by the whole module. Each call replaces it, so every chart set up earlier
         ' also shows its tips through the most recently created ToolTip.
         tt = New ToolTip
@@ -380,7 +385,9 @@ Partial Public Module ChartZoomPan
 
     Private Sub EnterKeyPressed(sender As Object, e As System.Windows.Forms.KeyEventArgs)
         Dim mr_dd As ToolStripTextBox = CType(sender, ToolStripTextBox)
-        Dim mr As ContextMenuStrip = CType(CType(mr_dd.OwnerItem.Owner, ContextMenuStrip), ContextMenuStrip)
+        ' Mono leaves OwnerItem Nothing for an item of a drop-down: the drop-down's own OwnerItem
+        ' is the same item, and is set.
+        Dim mr As ContextMenuStrip = CType(CType(CType(mr_dd.Owner, ToolStripDropDown).OwnerItem.Owner, ContextMenuStrip), ContextMenuStrip)
         If mr Is Nothing Or mr.SourceControl Is Nothing Then Exit Sub
         Dim chart As DataVisualization.Charting.Chart = TryCast(mr.SourceControl, DataVisualization.Charting.Chart)
 

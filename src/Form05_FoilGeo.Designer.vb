@@ -708,7 +708,6 @@ Partial Class Form05_FoilGeo
         Me.btn_ImageUp.TabStop = False
         Me.btn_ImageUp.Text = "↑"
         Me.btn_ImageUp.UseVisualStyleBackColor = False
-        AddHandler Me.btn_ImageUp.Click, AddressOf Me.btn_ImageUpClick
         AddHandler Me.btn_ImageUp.MouseDown, AddressOf Me.btn_ImageUpClick
         '
         'btn_ImageDown
@@ -750,7 +749,6 @@ Partial Class Form05_FoilGeo
         Me.btn_ImageRight.Text = "→"
         Me.btn_ImageRight.TextAlign = System.Drawing.ContentAlignment.TopCenter
         Me.btn_ImageRight.UseVisualStyleBackColor = False
-        AddHandler Me.btn_ImageRight.Click, AddressOf Me.btn_ImageRightClick
         AddHandler Me.btn_ImageRight.MouseDown, AddressOf Me.btn_ImageRightClick
         '
         'btn_ImageZoomPlus

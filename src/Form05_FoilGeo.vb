@@ -90,6 +90,8 @@ Partial Class Form05_FoilGeo
         ' This call is required by the designer.
         InitializeComponent()
         SetLanguage() ' mandatory before loading language sensitive controls
+        ' Mono draws no text in a label lower than its font's line: the mix panel's labels are 14 px.
+        For Each l As Label In grb_MixFoils.Controls.OfType(Of Label)() : l.Height = l.PreferredHeight : Next
         ' This runs after SetLanguage, so the layout recorded for resizing includes the French
         ' label texts and shifted Left positions.
         rs.FindAllControls(Me)

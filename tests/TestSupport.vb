@@ -51,6 +51,22 @@ Friend Module TestSupport
     End Function
 
     ''' <summary>
+    ''' Gives the pointer and the keys as a user does, through xdotool, then lets the windows
+    ''' handle them.
+    ''' </summary>
+    Friend Sub UserInput(ByVal xdotoolArgs As String)
+        Diagnostics.Process.Start("xdotool", xdotoolArgs).WaitForExit()
+        Dim clock As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew
+        While clock.ElapsedMilliseconds < 300
+            Application.DoEvents()
+        End While
+    End Sub
+
+    Friend Sub ClickOn(ByVal c As Control)
+        UserInput("mousemove --window " & c.Handle.ToInt64 & " 5 5 click 1")
+    End Sub
+
+    ''' <summary>
     ''' A NACA four-digit foil (m % camber at p tenths, t % thickness) in Selig order, as a .dat
     ''' file without its extension, the way LoadFoil takes it.
     ''' </summary>

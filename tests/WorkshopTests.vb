@@ -187,5 +187,28 @@ Public Class WorkshopTests
         Dim before As Image = Member(Of Chart)("cht_Foil").Images("MyPic").Image
         Run("btn_ImageRotPlusClick")
         Assert.NotSame(before, Member(Of Chart)("cht_Foil").Images("MyPic").Image)
+        ' Each arrow moves the picture one step a click.
+        For Each arrow As (Name As String, X As Single, Y As Single) In {("btn_ImageUp", 0, -1), ("btn_ImageDown", 0, 1), ("btn_ImageLeft", -1, 0), ("btn_ImageRight", 1, 0)}
+            Dim x As Single = Member(Of Single)("imgDecX"), y As Single = Member(Of Single)("imgDecY")
+            ClickOn(Member(Of Button)(arrow.Name))
+            Assert.Equal((x + arrow.X, y + arrow.Y), (Member(Of Single)("imgDecX"), Member(Of Single)("imgDecY")))
+        Next
+        ' Clear pic repaints the chart at once.
+        Dim chart As Chart = Member(Of Chart)("cht_Foil")
+        Dim repainted As Boolean = False
+        AddHandler chart.Invalidated, Sub(sender, e) repainted = repainted OrElse e.InvalidRect = chart.ClientRectangle
+        Run("btn_BackPicClick")
+        Assert.Equal("", chart.ChartAreas(0).BackImage)
+        Assert.True(repainted)
+    End Sub
+
+    <Fact>
+    Public Sub TheMixPanelShowsItsRatiosAndTheyFollowTheSliders()
+        Run("btn_MixFoilsClick")
+        Dim labels As List(Of Label) = Member(Of GroupBox)("grb_MixFoils").Controls.OfType(Of Label).ToList
+        Assert.Equal(6, labels.Count)
+        Assert.All(labels, Sub(l) Assert.True(l.Height >= l.PreferredHeight))
+        Member(Of TrackBar)("trb_MixFoils_1").Value = 10
+        Assert.Equal({"40", "60"}, {Member(Of Label)("btn_MixFoils_RatioUp1").Text, Member(Of Label)("btn_MixFoils_RatioUp2").Text})
     End Sub
 End Class

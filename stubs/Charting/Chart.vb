@@ -116,6 +116,11 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             MyBase.InsertItem(index, item)
             If Chart IsNot Nothing Then Chart.Invalidate()
         End Sub
+
+        Protected Overrides Sub ClearItems()
+            MyBase.ClearItems()
+            If Chart IsNot Nothing Then Chart.Invalidate()
+        End Sub
     End Class
 
     Public Class ChartAreaCollection
