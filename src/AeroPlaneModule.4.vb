@@ -66,10 +66,10 @@ Partial Public Module AeroPlaneModule
                     ' array must hold index VLMstepL.
                     For j = 0 To VLMstepL
                         ' Indices below 10 get a leading zero so the pt column sorts as text. The
-                        ' dS column is chord*ENV_F/2*ENV_F/40/10000, e.g. chord 0.1 and ENV_F 2000
-                        ' give 100 * 50 / 10000 = 0.5. The Cd tot columns are summed here, not
-                        ' stored.
-                        myline = String.Join(";", If(j < 10, "0", "") & j, Math.Round(spanPos(j) * ENV_F / 2, 1), Math.Round(VLMchord(j) * ENV_F / 2, 1), Math.Round(npPos(j), 1), Math.Round(VLMchord(j) * ENV_F / 2 * ENV_F / 40 / 10000, 2), Math.Round(LocalReynolds(j), 0), Math.Round(VLMalpha0(j), 2), Math.Round(VlmFoilMomentZero(j), 2), Math.Round(locClmax(j), 2), Math.Round(VLMtwist(j), 2), Math.Round(VLMAlpha_P(j), 2), Math.Round(locAlphai_L(j), 2), Math.Round(locAlphai_N(j), 2), Math.Round(LocalFoilLiftLinear(j), 2), Math.Round(LocalFoilLiftNonLinear(j), 2), Math.Round(LocalProjectedLiftLinear(j), 2), Math.Round(LocalProjectedLiftNonLinear(j), 2), Math.Round(LocalInducedDragLinear(j), 4), Math.Round(LocalInducedDragNonLinear(j), 4), Math.Round(LocalDragLinear(j), 4), Math.Round(LocalDragNonLinear(j), 4), Math.Round(LocalInducedDragLinear(j) + LocalDragLinear(j), 4), Math.Round(LocalInducedDragNonLinear(j) + LocalDragNonLinear(j), 4), Math.Round(LocalMomentLinear(j), 4), Math.Round(LocalMomentNonLinear(j), 4), Math.Round(LocalMomentCgLinear(j), 4), Math.Round(LocalMomentCgNonLinear(j), 4))
+                        ' dS column is chord*ENV_F/2 times the strip width ENV_F/(VLMstepL+1), /10000,
+                        ' e.g. chord 0.1, ENV_F 2000 and 40 strips give 100 * 50 / 10000 = 0.5. The
+                        ' Cd tot columns are summed here, not stored.
+                        myline = String.Join(";", If(j < 10, "0", "") & j, Math.Round(spanPos(j) * ENV_F / 2, 1), Math.Round(VLMchord(j) * ENV_F / 2, 1), Math.Round(npPos(j), 1), Math.Round(VLMchord(j) * ENV_F / 2 * ENV_F / (VLMstepL + 1) / 10000, 2), Math.Round(LocalReynolds(j), 0), Math.Round(VLMalpha0(j), 2), Math.Round(VlmFoilMomentZero(j), 2), Math.Round(locClmax(j), 2), Math.Round(VLMtwist(j), 2), Math.Round(VLMAlpha_P(j), 2), Math.Round(locAlphai_L(j), 2), Math.Round(locAlphai_N(j), 2), Math.Round(LocalFoilLiftLinear(j), 2), Math.Round(LocalFoilLiftNonLinear(j), 2), Math.Round(LocalProjectedLiftLinear(j), 2), Math.Round(LocalProjectedLiftNonLinear(j), 2), Math.Round(LocalInducedDragLinear(j), 4), Math.Round(LocalInducedDragNonLinear(j), 4), Math.Round(LocalDragLinear(j), 4), Math.Round(LocalDragNonLinear(j), 4), Math.Round(LocalInducedDragLinear(j) + LocalDragLinear(j), 4), Math.Round(LocalInducedDragNonLinear(j) + LocalDragNonLinear(j), 4), Math.Round(LocalMomentLinear(j), 4), Math.Round(LocalMomentNonLinear(j), 4), Math.Round(LocalMomentCgLinear(j), 4), Math.Round(LocalMomentCgNonLinear(j), 4))
                         mysw.WriteLine(myline)
                     Next
 
@@ -162,9 +162,10 @@ Partial Public Module AeroPlaneModule
             Next
             Dim front(EndPanel) As Point2Ddbl
             front(0) = New Point2Ddbl(Ypos, Zpos - DecY, False)
+            ' As DrawFront, with y upward: a single surface at no dihedral rises.
+            Dim shift As Double = If(mirrored, 0, Math.PI / 2)
             For i As Integer = 1 To EndPanel
-                Dim angle As Double = DihedralAngles(i - 1) - If(mirrored, 0, Math.PI / 2)
-                front(i) = New Point2Ddbl(front(i - 1).X + PanelLengths(i) * Math.Cos(angle), front(i - 1).Y + PanelLengths(i) * Math.Sin(angle), False)
+                front(i) = New Point2Ddbl(front(i - 1).X + PanelLengths(i) * Math.Cos(DihedralAngles(i - 1) - shift), front(i - 1).Y + PanelLengths(i) * Math.Sin(DihedralAngles(i - 1) + shift), False)
             Next
             For Each side As Integer In If(mirrored, {1, -1}, {1})
                 DxfPolyline(sb, 0, 0, 0, 1, 0, outline.Select(Function(p) New Point2Ddbl(side * p.X, p.Y, False)).ToArray, 5, "CONTINUOUS")

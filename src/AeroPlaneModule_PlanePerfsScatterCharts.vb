@@ -58,8 +58,12 @@ Partial Public Module AeroPlaneModule
             If saveFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.Cancel Then
                 Try
                     Dim Writer As New Xml.Serialization.XmlSerializer(GetType(MyPlanePerfsComparison))
+                    ' Mono does not read a column-less table back in step, so the empty slots are
+                    ' written as empty entries, which Load skips.
+                    Dim saved As MyPlanePerfsComparison = Clone()
+                    saved.PlanePerfs = PlanePerfs.Select(Function(p) If(p Is Nothing OrElse p.Data.Columns.Count = 0, Nothing, p)).ToArray
                     Using file As Xml.XmlWriter = Xml.XmlWriter.Create(saveFileDialog1.FileName)
-                        Writer.Serialize(file, Me)
+                        Writer.Serialize(file, saved)
                     End Using
                 Catch
                     MsgBox(txt_FileWriteError(LangIndex))
