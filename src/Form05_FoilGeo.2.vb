@@ -329,7 +329,9 @@ Partial Friend Class Form05_FoilGeo
                 openFile.InitialDirectory = DirMyImages
                 openFile.Filter = "Images Files (*.jpg *.png *.bmp *.tiff)| *.jpg; *.png; *.bmp; *.gif; *.tiff"
                 If openFile.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                    img = Bitmap.FromFile(openFile.FileName)
+                    ' Mono's dialog keeps the folder's "\" in FileName, and Image.FromFile does not
+                    ' go through MONO_IOMAP.
+                    img = Bitmap.FromFile(openFile.FileName.Replace("\"c, IO.Path.DirectorySeparatorChar))
                     ' White becomes transparent so the grid and foil stay visible behind traced
                     ' scans.
                     img.MakeTransparent(Color.White)

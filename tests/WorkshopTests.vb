@@ -177,11 +177,12 @@ Public Class WorkshopTests
         Run("btn_LoadFoilClick", NacaDat(2, 4, 12) & ".dat")
         Run("btn_BackFoilClick", NacaDat(0, 0, 12) & ".dat")
         Assert.Equal(81, Member(Of Chart)("cht_Foil").Series("Background foil").Points.Count)
-        Dim png As String = IO.Path.Combine(IO.Path.GetTempPath(), "scan.png")
+        ' The picture is picked by its name in the program's Images folder.
+        IO.Directory.CreateDirectory(DirMyImages.Replace("\", "/"))
         Using scan As New Bitmap(200, 100)
-            scan.Save(png)
+            scan.Save(IO.Path.Combine(DirMyImages.Replace("\", "/"), "scan.png"))
         End Using
-        Run("btn_BackPicClick", png)
+        Run("btn_BackPicClick", "scan.png")
         Assert.Equal("MyPic", Member(Of Chart)("cht_Foil").ChartAreas(0).BackImage)
         Assert.True(Member(Of GroupBox)("grb_AdjustImage").Visible)
         Dim before As Image = Member(Of Chart)("cht_Foil").Images("MyPic").Image
