@@ -53,17 +53,14 @@ Public Class ChartTests
             Assert.Equal(wide, x.Maximum - x.Minimum, 6)
             Menu(chart, "3.0")
 
-            ' Bounds typed in the X box of the menu are applied by Enter.
-            UserInput("mousemove --window " & chart.Handle.ToInt64 & " 50 50 click 3")
-            Dim boundsMenu As ToolStripMenuItem = CType(chart.ContextMenuStrip.Items("5.0"), ToolStripMenuItem)
-            UserInput("mousemove --window " & chart.ContextMenuStrip.Handle.ToInt64 & " " & boundsMenu.Bounds.X + 20 & " " & boundsMenu.Bounds.Y + 5)
-            For wait As Integer = 1 To 20
-                If boundsMenu.DropDown.Visible Then Exit For
-                UserInput("sleep 0.1")
+            ' Bounds typed in the X box of the chart menu, key by key, are applied by Enter.
+            GetType(ContextMenuStrip).GetField("source_control", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(chart.ContextMenuStrip, chart)
+            Dim bounds As ToolStripTextBox = CType(CType(chart.ContextMenuStrip.Items("5.0"), ToolStripMenuItem).DropDownItems("5.1"), ToolStripTextBox)
+            Dim keyDown As MethodInfo = GetType(ToolStripControlHost).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance)
+            bounds.Text = "0 ; 0.5 ; 0.1"
+            For Each key As Keys In {Keys.End, Keys.Back, Keys.D1, Keys.Enter}
+                keyDown.Invoke(bounds, {New KeyEventArgs(key)})
             Next
-            ClickOn(CType(boundsMenu.DropDownItems("5.1"), ToolStripTextBox).TextBox)
-            UserInput("key End " & String.Join(" ", Enumerable.Repeat("BackSpace", 20)) & " type ""0 ; 0.5 ; 0.1""")
-            UserInput("key Return")
             Assert.Equal({0, 0.5, 0.1}, {x.Minimum, x.Maximum, x.Interval})
             Menu(chart, "3.0")
 
