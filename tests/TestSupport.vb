@@ -51,19 +51,15 @@ Friend Module TestSupport
     End Function
 
     ''' <summary>
-    ''' Gives the pointer and the keys as a user does, through xdotool, then lets the windows
-    ''' handle them.
+    ''' Clicks the control with the pointer, as a user does (xdotool), then lets the window handle
+    ''' the click.
     ''' </summary>
-    Friend Sub UserInput(ByVal xdotoolArgs As String)
-        Diagnostics.Process.Start("xdotool", xdotoolArgs).WaitForExit()
+    Friend Sub ClickOn(ByVal c As Control)
+        Diagnostics.Process.Start("xdotool", "mousemove --window " & c.Handle.ToInt64 & " 5 5 click 1").WaitForExit()
         Dim clock As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew
         While clock.ElapsedMilliseconds < 300
             Application.DoEvents()
         End While
-    End Sub
-
-    Friend Sub ClickOn(ByVal c As Control)
-        UserInput("mousemove --window " & c.Handle.ToInt64 & " 5 5 click 1")
     End Sub
 
     ''' <summary>
