@@ -23,10 +23,15 @@ Friend Module TestSupport
     ''' </summary>
     Friend Function Answering(ByVal action As Action, Optional ByVal reply As String = Nothing) As List(Of String)
         Dim seen As New List(Of String)
+        Dim opened As New Dictionary(Of Form, Date)
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick,
             Sub()
                 For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(w) w.Modal).ToList
+                    ' A window is answered once it has been open a moment: Mono's file dialog, clicked
+                    ' while it still reads a folder holding a picture, never closes.
+                    If Not opened.ContainsKey(f) Then opened(f) = Date.Now
+                    If Date.Now - opened(f) < TimeSpan.FromSeconds(0.5) Then Continue For
                     Dim controls As List(Of Control) = GetAllControls(f).ToList
                     Dim nameBox As ComboBox = controls.OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
                     Dim textBox As TextBox = controls.OfType(Of TextBox).FirstOrDefault(Function(t) Not t.ReadOnly)
