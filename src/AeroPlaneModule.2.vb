@@ -33,9 +33,13 @@ Partial Public Module AeroPlaneModule
                         Cm0(i) = dt.Rows(j - 1)("Cm") + k * (dt.Rows(j)("Cm") - dt.Rows(j - 1)("Cm"))
                         Exit For
                     End If
-                    CdMin(i) = Math.Min(dt.Rows(j - 1)("Cd"), dt.Rows(j)("Cd"))
-                    ClMax(i) = Math.Max(dt.Rows(j - 1)("Cl"), dt.Rows(j)("Cl"))
                 Next
+                ' The extremes are those of the whole table. A table not computed yet is empty and
+                ' leaves them unchanged.
+                If dt.Rows.Count > 0 Then
+                    CdMin(i) = dt.Compute("Min(Cd)", "")
+                    ClMax(i) = dt.Compute("Max(Cl)", "")
+                End If
             Next
         End Sub
         Public Function Cd(ByVal Re As Single, ByVal Cl As Single) As Single

@@ -371,7 +371,7 @@ Partial Public Module AeroPlaneModule
             ' Thrust = rho*Ct*n^2*D^4 and power = rho*Cp*n^3*D^5, with n in rev/s and D in metres.
             Thrust = Rho * ThrustCoefficient * (Diameter * 0.0254) ^ 4 * (Rpm / 60) ^ 2
             Pin = Rho * PowerCoefficient * (Diameter * 0.0254) ^ 5 * (Rpm / 60) ^ 3
-            Pout = Thrust * V / 3.6
+            Pout = Thrust * V
         End Sub
 
     End Class
@@ -486,7 +486,7 @@ Partial Public Module AeroPlaneModule
                 ' to get motor shaft rpm. D is in inches.
                 Rpm = 60 * GearRatio * (Pout / (Rho * Cp0 * (D * 0.0254) ^ 5)) ^ (1 / 3)
                 GearedRpm = Rpm / GearRatio
-                GearedNoLoadRpm = NoLoadRpm / GearRatio
+                GearedNoLoadRpm = Rpm / kLoad / GearRatio
                 ' Kv is chosen so the loaded Rpm is kLoad times Kv*Voltage. NoLoadRpm is then
                 ' Kv*Voltage.
                 KvRating = Rpm / (Voltage * kLoad)

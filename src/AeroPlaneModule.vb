@@ -119,9 +119,8 @@ Partial Public Module AeroPlaneModule
             Dim mySerializer As XmlSerializer
             Try
                 mySerializer = New XmlSerializer(GetType(MyAppConfig))
-                ' The relative file name is resolved against the process current directory, not
-                ' DirMyApp.
-                Using myFileStream As System.Xml.XmlReader = System.Xml.XmlReader.Create(GeminiIniFile)
+                ' The file is kept in the program's folder, whatever the current directory.
+                Using myFileStream As System.Xml.XmlReader = System.Xml.XmlReader.Create(DirMyApp & "\" & GeminiIniFile)
                     ' The result replaces the module-level init, not Me. Me is changed only by
                     ' SetDefault on failure.
                     init = CType(mySerializer.Deserialize(myFileStream), MyAppConfig)
@@ -139,7 +138,7 @@ Partial Public Module AeroPlaneModule
             Dim mySerializer As XmlSerializer
             Try
                 mySerializer = New XmlSerializer(GetType(MyAppConfig))
-                Using myFileStream As System.Xml.XmlWriter = System.Xml.XmlWriter.Create(GeminiIniFile)
+                Using myFileStream As System.Xml.XmlWriter = System.Xml.XmlWriter.Create(DirMyApp & "\" & GeminiIniFile)
                     mySerializer.Serialize(myFileStream, init)
                 End Using
             Catch ex As Exception
@@ -364,32 +363,32 @@ Partial Public Module AeroPlaneModule
                             Return Nothing
                         End If
                         ' Ouverture du fichier en lecture seule
-                        Dim objReader As New System.IO.StreamReader(PathName)
-                        Name = objReader.ReadLine() ' Stockage du nom du profil
-                        Dim line As String
-                        ReDim Pts(-1)
-                        Dim DataItem() As String
-                        Dim Separators() As String
+                        Using objReader As New System.IO.StreamReader(PathName)
+                            Name = objReader.ReadLine() ' Stockage du nom du profil
+                            Dim line As String
+                            ReDim Pts(-1)
+                            Dim DataItem() As String
+                            Dim Separators() As String
 
-                        Do While objReader.Peek() <> -1
-                            line = objReader.ReadLine()
-                            line = line.Replace(ControlChars.Tab, " ")
-                            line = line.Replace(";", " ")
-                            ' Commas are taken as decimal separators, not as field separators.
-                            line = line.Replace(",", ".")
-                            Separators = {" "}
-                            DataItem = line.Split(Separators, StringSplitOptions.RemoveEmptyEntries)
-                            ' Padding to two entries lets a single-value line be indexed without
-                            ' an out-of-range error. Lines whose first field is not numeric, such
-                            ' as headers, are skipped.
-                            ReDim Preserve DataItem(1)
-                            ' Coordinates are rounded to four decimals on load, the same precision
-                            ' WriteFoil writes.
-                            If IsNumeric(DataItem(0)) Then
-                                Add(Pts, New Point2Ddbl(Val(FormatCoord(CSng(DataItem(0)))), Val(FormatCoord(CSng(DataItem(1)))), False))
-                            End If
-                        Loop
-                        objReader.Close()
+                            Do While objReader.Peek() <> -1
+                                line = objReader.ReadLine()
+                                line = line.Replace(ControlChars.Tab, " ")
+                                line = line.Replace(";", " ")
+                                ' Commas are taken as decimal separators, not as field separators.
+                                line = line.Replace(",", ".")
+                                Separators = {" "}
+                                DataItem = line.Split(Separators, StringSplitOptions.RemoveEmptyEntries)
+                                ' Padding to two entries lets a single-value line be indexed without
+                                ' an out-of-range error. Lines whose first field is not numeric, such
+                                ' as headers, are skipped.
+                                ReDim Preserve DataItem(1)
+                                ' Coordinates are rounded to four decimals on load, the same precision
+                                ' WriteFoil writes.
+                                If IsNumeric(DataItem(0)) Then
+                                    Add(Pts, New Point2Ddbl(Val(FormatCoord(CSng(DataItem(0)))), Val(FormatCoord(CSng(DataItem(1)))), False))
+                                End If
+                            Loop
+                        End Using
                         ' From here on nbPts is the last index, not the point count.
                         nbPts = Pts.Length - 1
                     Catch
@@ -416,7 +415,7 @@ Partial Public Module AeroPlaneModule
                         ' A version result of 0 gives up without a message. The returned count is
                         ' turned into a last index.
                         nbPts = CNCToolsRead(Profil, PathName, xmin, xmax, ymax, ymin, Pname) - 1
-                        If nbPts < Foil_MinPts Then
+                        If nbPts + 1 < Foil_MinPts Then
                             MsgBox(txt_NotEnoughtPoint(LangIndex))
                             Return Nothing
                         End If
@@ -424,10 +423,10 @@ Partial Public Module AeroPlaneModule
                         Name = System.IO.Path.GetFileNameWithoutExtension(PathName)
                         ReDim Pts(nbPts)
                         For i As Integer = 0 To nbPts
-                            ' Both axes are divided by the x extent. Y is first offset by the mean
-                            ' of two end points. For example, an extent of 200 with y = 12 and an
-                            ' end mean of 2 gives 0.05.
-                            Pts(i).X = Profil(i).X / (xmax - xmin)
+                            ' Both axes are divided by the x extent. X is first offset by xmin, and
+                            ' Y by the mean of two end points. For example, an extent of 200 with y
+                            ' = 12 and an end mean of 2 gives 0.05.
+                            Pts(i).X = (Profil(i).X - xmin) / (xmax - xmin)
                             Pts(i).Y = (Profil(i).Y - ((Profil(0).Y + Profil(nbPts).Y) / 2)) / (xmax - xmin)
                         Next
                     Catch
@@ -436,9 +435,9 @@ Partial Public Module AeroPlaneModule
                     End Try
                 End If
 
-                ' This check covers both branches. ExtractDimensions then needs Pts and nbPts
-                ' already set.
-                If nbPts < Foil_MinPts Then
+                ' This check covers both branches, on the point count as WriteFoil checks it.
+                ' ExtractDimensions then needs Pts and nbPts already set.
+                If nbPts + 1 < Foil_MinPts Then
                     MsgBox(txt_NotEnoughtPoint(LangIndex))
                     Return Nothing
                 End If
@@ -487,7 +486,7 @@ Partial Public Module AeroPlaneModule
         End Sub
 
         Sub WriteFoilDXF(Optional ByVal WithText As Boolean = False)
-            If Val(nbPts) < Foil_MinPts Then
+            If Val(nbPts + 1) < Foil_MinPts Then
                 MsgBox(txt_NotEnoughtPoint(LangIndex))
                 Exit Sub
             End If

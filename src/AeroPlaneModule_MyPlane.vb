@@ -295,7 +295,7 @@ Partial Public Module AeroPlaneModule
                     Datas.Cl_N = Datas.Wings(1).Cl_N + If(Wings(3).PanelAreas(0) > 0, kS3S1 * Datas.Wings(3).Cl_N, 0)
 
                     Datas.Cd_L = Datas.Wings(1).Cdtot_L + If(Wings(3).PanelAreas(0) > 0, kS3S1 * Datas.Wings(3).Cdtot_L, 0) _
-                                              + If(Wings(4).PanelAreas(0) > 0, kS4S1 * Datas.Wings(4).Cdtot_N, 0) + If(Fuselages(1).WettedArea > 0, kSFS1 * Datas.Fuselages(1).Cd, 0)
+                                              + If(Wings(4).PanelAreas(0) > 0, kS4S1 * Datas.Wings(4).Cdtot_L, 0) + If(Fuselages(1).WettedArea > 0, kSFS1 * Datas.Fuselages(1).Cd, 0)
 
                     Datas.Cd_N = Datas.Wings(1).Cdtot_N + If(Wings(3).PanelAreas(0) > 0, kS3S1 * Datas.Wings(3).Cdtot_N, 0) _
                                               + If(Wings(4).PanelAreas(0) > 0, kS4S1 * Datas.Wings(4).Cdtot_N, 0) + If(Fuselages(1).WettedArea > 0, kSFS1 * Datas.Fuselages(1).Cd, 0)
@@ -377,9 +377,9 @@ iAlpha_Suite:
                         If PerfsDatas(ii).Cl_L > 0 And PerfsDatas(ii).Cl_N > 0 Then Exit For
                     Next
 
-                    ' Each call removes index 0, so this loop makes ii + 1 removals from the front
-                    ' of the array.
-                    For iA As Integer = 0 To ii
+                    ' Each call removes index 0, so this loop makes ii removals from the front of
+                    ' the array and keeps the first point of positive lift.
+                    For iA As Integer = 0 To ii - 1
                         RemoveAt(PerfsDatas, 0)
                     Next
                 End If

@@ -103,12 +103,16 @@ Module AppStartup
         Dim errorMsg As String = String.Format("Exception Type : {0}", e.[GetType]().Name) & vbLf
         errorMsg &= "Stack Trace :" & vbLf & e.StackTrace.ToString()
 
-        ' Log exception to a file on disk
-        Using logWriter As New System.IO.StreamWriter(Application.StartupPath & "\errorlog.txt", True)
-            logWriter.Write("Date/Time: " & DateTime.Now.ToString() & vbCrLf)
-            logWriter.Write(errorMsg & vbCrLf)
-            logWriter.Write("================================================" & vbCrLf)
-        End Using
+        ' Log exception to a file on disk. A log that cannot be written (a read-only program
+        ' folder) must not hide the error: the notice still shows.
+        Try
+            Using logWriter As New System.IO.StreamWriter(Application.StartupPath & "\errorlog.txt", True)
+                logWriter.Write("Date/Time: " & DateTime.Now.ToString() & vbCrLf)
+                logWriter.Write(errorMsg & vbCrLf)
+                logWriter.Write("================================================" & vbCrLf)
+            End Using
+        Catch
+        End Try
 
         errorMsg = "An unexpected error occurred :(" & vbLf & vbLf
         errorMsg &= "Please contact Fabrikam Flight Labs team" & vbLf
@@ -148,6 +152,9 @@ Module AppStartup
         ' The invariant culture makes number formatting independent of the Windows regional
         ' settings.
         Application.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
+        ' Mono's Application.CurrentCulture keeps its own value and leaves the thread's culture,
+        ' which formatting and parsing use, at the system's.
+        Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
         Application.EnableVisualStyles()
         ' Must be called before any window is created, or it throws.
         Application.SetCompatibleTextRenderingDefault(False)

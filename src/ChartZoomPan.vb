@@ -193,15 +193,17 @@ Partial Public Module ChartZoomPan
         Dim splitStr() As String
 
         ' Each opening refreshes the boxes from the live axes, for example after a zoom or pan.
-        ' Only fields that already hold a number are replaced. "Auto" stays "Auto". Each box needs
-        ' three parts here.
+        ' Only fields that already hold a number are replaced. "Auto" stays "Auto". A box edited
+        ' to fewer than three parts is padded, and its missing parts become "Auto".
         splitStr = mr_dd.Items("5.1").Text.Split(separator, StringSplitOptions.RemoveEmptyEntries)
+        ReDim Preserve splitStr(2)
         splitStr(0) = If(IsNumeric(splitStr(0)), RoundToSignificantDigits(CDbl(chart.ChartAreas(0).AxisX.Minimum), SignificantDigits), "Auto")
         splitStr(1) = If(IsNumeric(splitStr(1)), RoundToSignificantDigits(CDbl(chart.ChartAreas(0).AxisX.Maximum), SignificantDigits), "Auto")
         splitStr(2) = If(IsNumeric(splitStr(2)), RoundToSignificantDigits(CDbl(chart.ChartAreas(0).AxisX.Interval), SignificantDigits), "Auto")
         mr_dd.Items.Item("5.1").Text = splitStr(0) & " ; " & splitStr(1) & " ; " & splitStr(2)
 
         splitStr = mr_dd.Items("5.2").Text.Split(separator, StringSplitOptions.RemoveEmptyEntries)
+        ReDim Preserve splitStr(2)
         splitStr(0) = If(IsNumeric(splitStr(0)), RoundToSignificantDigits(CDbl(chart.ChartAreas(0).AxisY.Minimum), SignificantDigits), "Auto")
         splitStr(1) = If(IsNumeric(splitStr(1)), RoundToSignificantDigits(CDbl(chart.ChartAreas(0).AxisY.Maximum), SignificantDigits), "Auto")
         splitStr(2) = If(IsNumeric(splitStr(2)), RoundToSignificantDigits(CDbl(chart.ChartAreas(0).AxisY.Interval), SignificantDigits), "Auto")
@@ -209,6 +211,7 @@ Partial Public Module ChartZoomPan
 
         If chart.ChartAreas(0).AxisY2.Enabled Then
             splitStr = mr_dd.Items("5.3").Text.Split(separator, StringSplitOptions.RemoveEmptyEntries)
+            ReDim Preserve splitStr(2)
             splitStr(0) = If(IsNumeric(splitStr(0)), RoundToSignificantDigits(CDbl(chart.ChartAreas(0).AxisY2.Minimum), SignificantDigits), "Auto")
             splitStr(1) = If(IsNumeric(splitStr(1)), RoundToSignificantDigits(CDbl(chart.ChartAreas(0).AxisY2.Maximum), SignificantDigits), "Auto")
             splitStr(2) = If(IsNumeric(splitStr(2)), RoundToSignificantDigits(CDbl(chart.ChartAreas(0).AxisY2.Interval), SignificantDigits), "Auto")
@@ -341,14 +344,15 @@ Partial Public Module ChartZoomPan
                 ' The menu is closed before the modal dialog opens.
                 cM.Hide()
 
-                Dim savFileDlg As New SaveFileDialog
-                savFileDlg.InitialDirectory = DirMyImages
-                savFileDlg.Filter = "Images Files (*.png)|*.png"
-                savFileDlg.AddExtension = True
+                Using savFileDlg As New SaveFileDialog
+                    savFileDlg.InitialDirectory = DirMyImages
+                    savFileDlg.Filter = "Images Files (*.png)|*.png"
+                    savFileDlg.AddExtension = True
 
-                If savFileDlg.ShowDialog() = DialogResult.OK Then
-                    chart.SaveImage(savFileDlg.FileName, DataVisualization.Charting.ChartImageFormat.Png)
-                End If
+                    If savFileDlg.ShowDialog() = DialogResult.OK Then
+                        chart.SaveImage(savFileDlg.FileName, DataVisualization.Charting.ChartImageFormat.Png)
+                    End If
+                End Using
 
                 'chart context menu item 7
             Case "7.0"
@@ -454,9 +458,10 @@ Partial Public Module ChartZoomPan
             Dim AxYMax As Single = AxY.ValueToPixelPosition(AxY.Maximum)
 
             ' This clamps the pointer to the plot area. Pixel Y grows downward, so the Y maximum
-            ' has the smaller pixel value and is the lower clamp.
-            Dim mouseX As Integer = CInt(Math.Max(AxXMin, Math.Min(CSng(e.X), AxXMax)))
-            Dim mouseY As Integer = CInt(Math.Max(AxYMax, Math.Min(CSng(e.Y), AxYMin)))
+            ' has the smaller pixel value unless the axis is reversed: the clamps are the smaller
+            ' and the larger pixel of either axis.
+            Dim mouseX As Integer = CInt(Math.Max(Math.Min(AxXMin, AxXMax), Math.Min(CSng(e.X), Math.Max(AxXMin, AxXMax))))
+            Dim mouseY As Integer = CInt(Math.Max(Math.Min(AxYMax, AxYMin), Math.Min(CSng(e.Y), Math.Max(AxYMax, AxYMin))))
 
             If zoomingNow Then
                 ' SetAxisFormats calls Application.DoEvents, which can deliver another MouseMove
@@ -707,8 +712,9 @@ Partial Public Module ChartZoomPan
             axMin = Math.Max(axis.Minimum, axis.PixelPositionToValue(pxLow))
             axMax = Math.Min(axis.Maximum, axis.PixelPositionToValue(pxHi))
         Else
-            axMax = Math.Max(axis.Maximum, axis.PixelPositionToValue(pxLow))
-            axMin = Math.Min(axis.Minimum, axis.PixelPositionToValue(pxHi))
+            ' On a reversed axis the low pixel holds the larger value; the same clamping applies.
+            axMax = Math.Min(axis.Maximum, axis.PixelPositionToValue(pxLow))
+            axMin = Math.Max(axis.Minimum, axis.PixelPositionToValue(pxHi))
         End If
 
         ' This gives five major divisions. For example, 2..12 gives an interval of 2. The minor
@@ -1016,7 +1022,8 @@ Partial Public Module ChartZoomPan
             chart.Images.Clear()
             chart.ChartAreas(0).BackImage = ""
             If backImgExist Then
-                chart.Images.Add(New DataVisualization.Charting.NamedImage("MyPic", backImg))
+                ' A copy, as the named images are disposed with their image at the next change.
+                chart.Images.Add(New DataVisualization.Charting.NamedImage("MyPic", New Bitmap(backImg)))
                 chart.ChartAreas(0).BackImage = "MyPic"
                 backImgScaleX = 1
                 backImgScaleY = 1

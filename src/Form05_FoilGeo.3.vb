@@ -193,11 +193,13 @@ Partial Friend Class Form05_FoilGeo
                         CurPoint.Color = Color.Green
                         CurPoint.MarkerSize = 8
 
-                        foil(1).Pts(hit.PointIndex).X = FormatCoord(fx)
-                        foil(1).Pts(hit.PointIndex).Y = FormatCoord(fy)
-                        foil(1).Pts(hit.PointIndex).m = True
-                        ltb_FoilPointsChangeIndex(hit.PointIndex + 1)
-                        ltb_FoilPoints.Items(hit.PointIndex + 1) = FormatCoord(fx) & "   " & FormatCoord(fy)
+                        ' CurPointIndex is the point that HighLight took, which may be the one
+                        ' before the hit point.
+                        foil(1).Pts(CurPointIndex).X = FormatCoord(fx)
+                        foil(1).Pts(CurPointIndex).Y = FormatCoord(fy)
+                        foil(1).Pts(CurPointIndex).m = True
+                        ltb_FoilPointsChangeIndex(CurPointIndex + 1)
+                        ltb_FoilPoints.Items(CurPointIndex + 1) = FormatCoord(fx) & "   " & FormatCoord(fy)
                         CurPoint.XValue = FormatCoord(fx)
                         CurPoint.YValues(0) = FormatCoord(fy)
 
@@ -488,11 +490,11 @@ Partial Friend Class Form05_FoilGeo
             Next j
 
             ' The 301-element work arrays are cut down to the counts just read, so the spline only
-            ' sees real points.
+            ' sees real points. The lower loop leaves j one past its last point.
             ReDim Preserve xValuesUp1(i)
-            ReDim Preserve xValuesDn1(j)
+            ReDim Preserve xValuesDn1(j - 1)
             ReDim Preserve yValuesUp1(i)
-            ReDim Preserve yValuesDn1(j)
+            ReDim Preserve yValuesDn1(j - 1)
 
             FoilBezier.InterpolXY(False, xValuesUp1, yValuesUp1, ptXup1, ptYup1)
             FoilBezier.InterpolXY(False, xValuesDn1, yValuesDn1, ptXdn1, ptYdn1)
@@ -508,9 +510,9 @@ Partial Friend Class Form05_FoilGeo
             Next j
 
             ReDim Preserve xValuesUp2(i)
-            ReDim Preserve xValuesDn2(j)
+            ReDim Preserve xValuesDn2(j - 1)
             ReDim Preserve yValuesUp2(i)
-            ReDim Preserve yValuesDn2(j)
+            ReDim Preserve yValuesDn2(j - 1)
 
             FoilBezier.InterpolXY(False, xValuesUp2, yValuesUp2, ptXup2, ptYup2)
             FoilBezier.InterpolXY(False, xValuesDn2, yValuesDn2, ptXdn2, ptYdn2)

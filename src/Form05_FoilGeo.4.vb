@@ -45,9 +45,9 @@ Partial Friend Class Form05_FoilGeo
         Dim Re As Integer
         Dim IsProcessOK As Boolean = True
 
-        ' grbPolarHideShow toggles the panel from the current ShowPolar state, so this call hides
-        ' the log panel if it is already open.
-        grbPolarHideShow()
+        ' grbPolarHideShow toggles the panel from the current ShowPolar state, so it is called only
+        ' to open the log panel.
+        If Not ShowPolar Then grbPolarHideShow()
 
         ' Val gives 0 for text that does not start with a number. nCrit, XtrTop and XtrBot are
         ' Integer, so their values are rounded to whole numbers here.
@@ -164,8 +164,8 @@ Partial Friend Class Form05_FoilGeo
                 ltb_PolData.Items.Add("Alpha0 = " & PolarFoil(1).Alpha0(j) & " , Cm0 = " & PolarFoil(1).Cm0(j))
                 ltb_PolData.Items.Add("----------------------------------------------------------------")
 
-                If IO.File.Exists("polar.txt") Then
-                    IO.File.Delete("polar.txt")
+                If IO.File.Exists(DirMyApp & "\polar.txt") Then
+                    IO.File.Delete(DirMyApp & "\polar.txt")
                 End If
 
             Next
@@ -302,7 +302,8 @@ Partial Friend Class Form05_FoilGeo
                 ptLoFoil1X(j) = MixFoil1.Pts(MixFoil1.nbPts - j).X
                 ptLoFoil1Y(j) = MixFoil1.Pts(MixFoil1.nbPts - j).Y
             Next
-            ReDim Preserve ptUpFoil1X(Idx1), ptLoFoil1X(j), ptUpFoil1Y(Idx1), ptLoFoil1Y(j)
+            ' The loop leaves j one past the last lower point.
+            ReDim Preserve ptUpFoil1X(Idx1), ptLoFoil1X(j - 1), ptUpFoil1Y(Idx1), ptLoFoil1Y(j - 1)
 
             'Increase points number to perform next mix
             HermiteSpline.InterpolXY(False, ptUpFoil1X, ptUpFoil1Y, UpX1, UpY1)
@@ -313,7 +314,7 @@ Partial Friend Class Form05_FoilGeo
                 ptUpFoil2X(i) = MixFoil2.Pts(i).X
                 ptUpFoil2Y(i) = MixFoil2.Pts(i).Y
                 If MixFoil2.Pts(i).X < 0.1 Then
-                    If MixFoil2.Pts(i + 2).X >= MixFoil2.Pts(i).X Then
+                    If MixFoil2.Pts(i + 1).X >= MixFoil2.Pts(i).X Then
                         If MixFoil2.Pts(i + 1).Y < 0 Then
                             Exit For
                         End If
@@ -325,7 +326,7 @@ Partial Friend Class Form05_FoilGeo
                 ptLoFoil2X(j) = MixFoil2.Pts(MixFoil2.nbPts - j).X
                 ptLoFoil2Y(j) = MixFoil2.Pts(MixFoil2.nbPts - j).Y
             Next
-            ReDim Preserve ptUpFoil2X(Idx2), ptLoFoil2X(j), ptUpFoil2Y(Idx2), ptLoFoil2Y(j)
+            ReDim Preserve ptUpFoil2X(Idx2), ptLoFoil2X(j - 1), ptUpFoil2Y(Idx2), ptLoFoil2Y(j - 1)
 
             'Increase points number to perform next mix
             HermiteSpline.InterpolXY(False, ptUpFoil2X, ptUpFoil2Y, UpX2, UpY2)

@@ -485,7 +485,11 @@ Partial Public Class Form10_PlaneAnalysis
         btn_SolveClimb.BackColor = Color.White
         Cursor = Cursors.WaitCursor
         StopCalc = False
-        PerfsSave()
+        ' A refused envelope (message shown) solves nothing.
+        If Not PerfsSave() Then
+            SkipChange = False
+            Exit Sub
+        End If
 
         ' The resolution index sets the number of Vx rows and Vz steps: 25, 50, 75 or 100.
         Select Case cbb_Resolution.SelectedIndex

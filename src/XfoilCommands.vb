@@ -52,8 +52,12 @@ Module XfoilCommands
             IsTimeOut = Not myProcess.WaitForExit(10000)
             ' If the process is running after the timeout.
             If IsTimeOut Then
-                ' Kill the process.
+                ' Kill the process, and the xfoil it started, which outlives cmd.
                 myProcess.Kill()
+                For Each p As Process In Process.GetProcessesByName("xfoil.dll")
+                    p.Kill()
+                    p.WaitForExit()
+                Next
             End If
         End Using
 
@@ -129,8 +133,8 @@ Module XfoilCommands
         NACAreference = InputBox(vbLf & vbLf & vbLf & "NACA 4 / 5 digits airfoil reference :", "NACA generator", "")
         ' InputBox also returns "" on Cancel, so Cancel aborts the same way as an empty entry.
         If NACAreference = "" Then Exit Sub
-        ' This accepts 3 to 5 numeric characters. For example, "0012" gives NACA0012.
-        If Not IsNumeric(NACAreference) Or Len(NACAreference) > 5 Or Len(NACAreference) < 3 Then
+        ' This accepts 3 to 5 digits. For example, "0012" gives NACA0012.
+        If Not NACAreference.All(AddressOf Char.IsDigit) Or Len(NACAreference) > 5 Or Len(NACAreference) < 3 Then
             MsgBox(txt_ErrorNACA(LangIndex), MsgBoxStyle.Exclamation) : Exit Sub
         Else
             FoilName = "NACA" & NACAreference

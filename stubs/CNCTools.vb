@@ -1,7 +1,6 @@
 ' Stand-in for the CNC tools import library that MyFoil.LoadFoil calls (outside code that can't be
 ' had): it reads the outline of a foil drawn in a DXF, HPGL (.plt, .prn, .hpgl) or EPS file, as
-' the points of the file in their order, moved so that the leading edge is at x = 0, with the
-' extents of the outline.
+' the points of the file in their order, with the extents of the outline.
 Imports System.Globalization
 
 Public Module CNCTools
@@ -35,10 +34,7 @@ Public Module CNCTools
         pts = pts.Where(Function(p, i) i = 0 OrElse p <> pts(i - 1)).ToList
         ReDim Profil(Math.Max(0, pts.Count - 1))
         If pts.Count > 0 Then
-            ' The caller takes the points with the leading edge, the leftmost point, at x = 0.
-            Dim lead As Single = pts.Min(Function(p) p.X)
-            pts = pts.Select(Function(p) New PointF(p.X - lead, p.Y)).ToList
-            xmin = 0 : xmax = pts.Max(Function(p) p.X)
+            xmin = pts.Min(Function(p) p.X) : xmax = pts.Max(Function(p) p.X)
             ymin = pts.Min(Function(p) p.Y) : ymax = pts.Max(Function(p) p.Y)
         End If
         For i As Integer = 0 To pts.Count - 1

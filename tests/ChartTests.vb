@@ -62,6 +62,12 @@ Public Class ChartTests
                 keyDown.Invoke(bounds, {New KeyEventArgs(key)})
             Next
             Assert.Equal({0, 0.5, 0.1}, {x.Minimum, x.Maximum, x.Interval})
+            ' A box left with two parts, the menu closed without Enter, is filled when it opens again.
+            bounds.Text = "0 ; 0.5"
+            chart.ContextMenuStrip.Show(chart, New Point(20, 20))
+            CType(chart.ContextMenuStrip.Items("5.0"), ToolStripMenuItem).ShowDropDown()
+            chart.ContextMenuStrip.Close()
+            Assert.Equal("0 ; 0.5 ; Auto", bounds.Text)
             Menu(chart, "3.0")
 
             Dim png As String = IO.Path.Combine(IO.Path.GetTempPath(), "chart.png")
@@ -79,6 +85,31 @@ Public Class ChartTests
                 Assert.True(curvePixels > 100)
             End Using
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub AZoomWindowOnTheCpGraphNarrowsItsReversedAxis()
+        FreshConfig()
+        Dim here As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = IO.Path.GetTempPath()
+        ' XFoil's points from the trailing edge round the nose and back, Cp from 0.2 down to -1.
+        IO.File.WriteAllLines("cp.txt", Enumerable.Range(0, 41).Select(Function(i) FormatNb(Math.Abs(20 - i) / 20, 4) & " 0 " & FormatNb(1.2 * Math.Abs(20 - i) / 20 - 1, 4)))
+        Try
+            Using cp As New Form09_CPgraph("test", 100000, 9, 100, 100, 2)
+                cp.Show()
+                Dim chart As Chart = cp.cht_Cp
+                chart.Tag.UpdateAxisBaseData()
+                Dim x As Axis = chart.ChartAreas(0).AxisX, y As Axis = chart.ChartAreas(0).AxisY
+                Menu(chart, "1.0")
+                Mouse(chart, "Down", CInt(x.ValueToPixelPosition(0.2)), CInt(y.ValueToPixelPosition(-0.6)))
+                Mouse(chart, "Move", CInt(x.ValueToPixelPosition(0.8)), CInt(y.ValueToPixelPosition(0)))
+                Mouse(chart, "Up", CInt(x.ValueToPixelPosition(0.8)), CInt(y.ValueToPixelPosition(0)))
+                Assert.Equal(-0.6, y.Minimum, 1)
+                Assert.Equal(0, y.Maximum, 1)
+            End Using
+        Finally
+            Environment.CurrentDirectory = here
+        End Try
     End Sub
 
     <Fact>

@@ -38,6 +38,14 @@ Public Class FoilTests
         Assert.Equal(10, yOut(39))
         Call New Interpol.StepCurve().InterpolXY(True, {0, 200}, {0, 10}, xOut, yOut)
         Assert.Equal(200, xOut(39))
+        ' A repeated first point.
+        Call New Interpol.LinearCurve().InterpolXY(True, {0, 0, 200}, {0, 0, 10}, xOut, yOut)
+        Assert.Equal(0, yOut(0))
+        Call New Interpol.StepCurve().InterpolXY(True, {0, 0, 200}, {0, 0, 10}, xOut, yOut)
+        Assert.Equal(0, xOut(0))
+        ' A value at either end of a rising or falling curve.
+        Dim line As New Interpol.LinearCurve
+        Assert.Equal({10.0, 0, 10}, {line.InterpolY({0, 200}, {0, 10}, 200), line.InterpolY({200, 0}, {10, 0}, 0), line.InterpolY({200, 0}, {10, 0}, 200)})
     End Sub
 
     <Fact>

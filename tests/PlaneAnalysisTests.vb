@@ -115,6 +115,11 @@ Public Class PlaneAnalysisTests
             Member(Of TextBox)(f, "txb_AlphaMax").Text = "-5"
             Dim seen As List(Of String) = Answering(Sub() f.PerfsCalc(True))
             Assert.Equal({"Invalid flight enveloppe"}, seen)
+            ' Solve climb refuses it too, and solves nothing.
+            Dim climb As Series = Member(Of Chart)(f, "cht_Climb_Speed").Series.First(Function(s) s.Name <> "Default")
+            seen = Answering(Sub() f.GetType.GetMethod("SolveClimb", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing))
+            Assert.Equal({"Invalid flight enveloppe"}, seen)
+            Assert.Empty(climb.Points)
         End Using
     End Sub
 

@@ -24,6 +24,77 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub TheStartReadsFoilsTheSameOnAFrenchSystem()
+        FreshConfig()
+        Dim dat As String = NacaDat(2, 4, 12)
+        Dim system As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim loaded As New MyFoil
+        Dim started As EventHandler = Nothing
+        ' Once the main window is up, a foil is loaded in it and the program is closed.
+        started = Sub()
+                      Dim main As Form = Application.OpenForms.OfType(Of Form01_Main).FirstOrDefault
+                      If main Is Nothing Then Exit Sub
+                      RemoveHandler Application.Idle, started
+                      loaded.LoadFoil(dat)
+                      main.Close()
+                  End Sub
+        AddHandler Application.Idle, started
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fr-FR")
+        Try
+            Answering(Sub() AppStartup.Main())
+        Finally
+            RemoveHandler Application.Idle, started
+            Threading.Thread.CurrentThread.CurrentCulture = system
+            ' The start's error handlers go with it.
+            Dim handler As Reflection.MethodInfo = GetType(AppStartup).GetMethod("OnThreadException", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+            RemoveHandler Application.ThreadException, CType([Delegate].CreateDelegate(GetType(Threading.ThreadExceptionEventHandler), handler), Threading.ThreadExceptionEventHandler)
+            handler = GetType(AppStartup).GetMethod("UnhandledExceptionEventRaised", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+            RemoveHandler AppDomain.CurrentDomain.UnhandledException, CType([Delegate].CreateDelegate(GetType(UnhandledExceptionEventHandler), handler), UnhandledExceptionEventHandler)
+        End Try
+        Assert.Equal(80, loaded.nbPts)
+        Assert.InRange(loaded.Ep, 11.9, 12.1)
+    End Sub
+
+    <Fact>
+    Public Sub TheSettingsStayInTheProgramFolderWhateverTheCurrentFolder()
+        FreshConfig()
+        Dim here As String = Environment.CurrentDirectory
+        Try
+            Environment.CurrentDirectory = IO.Path.GetTempPath()
+            init.Altitude = 1234
+            init.Save()
+            Environment.CurrentDirectory = "/"
+            init = New MyAppConfig
+            init.Load()
+            Assert.Equal(1234, init.Altitude)
+        Finally
+            Environment.CurrentDirectory = here
+            IO.File.Delete(IO.Path.Combine(DirMyApp.Replace("\", "/"), MyAppConfig.GeminiIniFile))
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnErrorIsShownWhenItsLogCannotBeWritten()
+        ' A folder where the log should be: the log cannot be opened.
+        Dim log As String = IO.Path.Combine(Application.StartupPath, "errorlog.txt")
+        IO.File.Delete(log)
+        IO.Directory.CreateDirectory(log)
+        Dim failure As Exception = Nothing
+        Try
+            Throw New InvalidOperationException("test")
+        Catch ex As Exception
+            failure = ex
+        End Try
+        Try
+            Dim handler As Reflection.MethodInfo = GetType(AppStartup).GetMethod("OnThreadException", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+            Dim seen As List(Of String) = Answering(Sub() handler.Invoke(Nothing, {Nothing, New Threading.ThreadExceptionEventArgs(failure)}))
+            Assert.Contains(seen, Function(s) s.StartsWith("An unexpected error occurred"))
+        Finally
+            IO.Directory.Delete(log)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PlaneCalcRecomputesThePlane()
         FreshConfig()
         Using main As New Form01_Main

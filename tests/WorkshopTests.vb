@@ -65,6 +65,7 @@ Public Class WorkshopTests
         Assert.StartsWith("Process completed successfully", seen.Last)
         For j As Integer = 0 To 6
             Assert.InRange(PolarFoil(1).Data(j).Rows.Count, 12, 15)
+            Assert.Equal({CSng(PolarFoil(1).Data(j).Compute("Max(Cl)", "")), CSng(PolarFoil(1).Data(j).Compute("Min(Cd)", ""))}, {PolarFoil(1).ClMax(j), PolarFoil(1).CdMin(j)})
         Next
         Dim cl, cd, cm, clmax As Single
         PolarFoil(1).ClCdCm(1000000, 0, cl, cd, cm, clmax)
@@ -148,6 +149,30 @@ Public Class WorkshopTests
         Answering(Sub() load.Invoke(Workshop, {Member(Of Button)("btn_MixFoils_Load2"), EventArgs.Empty}), NacaDat(4, 4, 12) & ".dat")
         Assert.InRange(foil(1).Camb, 1.7, 2.3)
         Assert.InRange(foil(1).Ep, 11.5, 12.5)
+        ' A foil whose nose lies above y = 0 keeps it there, where both sides meet.
+        Dim raised As String = IO.Path.Combine(IO.Path.GetTempPath(), "raised")
+        IO.File.WriteAllLines(raised & ".dat", IO.File.ReadAllLines(NacaDat(0, 0, 12) & ".dat").Select(
+                              Function(l, i) If(i = 0, l, l.Split(" "c)(0) & " " & FormatCoord(CSng(Val(l.Split(" "c)(1)) + 0.005)))))
+        Answering(Sub() load.Invoke(Workshop, {Member(Of Button)("btn_MixFoils_Load1"), EventArgs.Empty}), raised & ".dat")
+        Answering(Sub() load.Invoke(Workshop, {Member(Of Button)("btn_MixFoils_Load2"), EventArgs.Empty}), raised & ".dat")
+        Assert.Equal(0.005, foil(1).Pts(80).Y, 4)
+    End Sub
+
+    <Fact>
+    Public Sub AnXfoilRunPastItsTimeIsStoppedWithTheXfoilItStarted()
+        IO.File.Copy(NacaDat(2, 4, 12) & ".dat", "tmp.dat", True)
+        Try
+            ' Thirty thousand angles take XFoil far longer than its ten seconds.
+            XfoilPolarGeneration("tmp", 25000, 9, 100, 100, -10, 20, 0.001)
+            Assert.True(IsTimeOut)
+            ' XFoil no longer writes its results.
+            Dim written As Long = New IO.FileInfo("polar.txt").Length
+            Threading.Thread.Sleep(2000)
+            Assert.Equal(written, New IO.FileInfo("polar.txt").Length)
+        Finally
+            CleanXfoil()
+            IO.File.Delete("tmp.dat")
+        End Try
     End Sub
 
     <Fact>

@@ -67,18 +67,18 @@ Public Class LinearCurve
             xIn.Length <> yIn.Length Then Return Double.NaN
 
         Dim bIntervalFound As Boolean = False, n As Integer
-        ' The first segment that crosses X is used, so x may rise or fall. An empty xIn throws
-        ' here, and an X outside the range returns NaN.
+        ' The first segment that crosses or ends at X is used, so x may rise or fall. An empty xIn
+        ' throws here, and an X outside the range returns NaN.
         If xIn(0) > X Then
             For n = 1 To xIn.Length - 1
-                If xIn(n) < X Then
+                If xIn(n) <= X Then
                     bIntervalFound = True
                     Exit For
                 End If
             Next
         Else
             For n = 1 To xIn.Length - 1
-                If xIn(n) > X Then
+                If xIn(n) >= X OrElse xIn(0) = X Then
                     bIntervalFound = True
                     Exit For
                 End If
@@ -113,7 +113,8 @@ Public Class LinearCurve
                 If xOrig(j + 1) >= xInterp(i) Then
                     denominator = xOrig(j + 1) - xOrig(j)
                     numerator = xInterp(i) - xOrig(j)
-                    ratio = numerator / denominator
+                    ' A segment of zero length (a repeated point) gives its first point.
+                    ratio = If(denominator = 0, 0, numerator / denominator)
                     yInterp(i) = (1 - ratio) * yOrig(j) + ratio * yOrig(j + 1)
                     j0 = j
                     Exit For

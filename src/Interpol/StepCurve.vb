@@ -66,7 +66,8 @@ Public Class StepCurve
                 If xOrig(j + 1) >= xInterp(i) Then
                     denominator = xOrig(j + 1) - xOrig(j)
                     numerator = xInterp(i) - xOrig(j)
-                    ratio = numerator / denominator
+                    ' A segment of zero length (a repeated point) gives its first point.
+                    ratio = If(denominator = 0, 0, numerator / denominator)
                     yInterp(i) = (1 - ratio) * yOrig(j) + ratio * yOrig(j + 1)
                     j0 = j
                     Exit For
