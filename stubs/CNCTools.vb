@@ -1,6 +1,6 @@
 ' Stand-in for the CNC tools import library that MyFoil.LoadFoil calls (outside code that can't be
 ' had): it reads the outline of a foil drawn in a DXF, HPGL (.plt, .prn, .hpgl) or EPS file, as
-' the points of the file in their order, with the extents of the outline.
+' the points of the file in their order, with the extents of the drawing.
 Imports System.Globalization
 
 Public Module CNCTools
@@ -33,14 +33,14 @@ Public Module CNCTools
         ' A point repeated at once adds nothing to the outline.
         pts = pts.Where(Function(p, i) i = 0 OrElse p <> pts(i - 1)).ToList
         ReDim Profil(Math.Max(0, pts.Count - 1))
-        If pts.Count > 0 Then
-            xmin = pts.Min(Function(p) p.X) : xmax = pts.Max(Function(p) p.X)
-            ymin = pts.Min(Function(p) p.Y) : ymax = pts.Max(Function(p) p.Y)
-        End If
         For i As Integer = 0 To pts.Count - 1
             Profil(i).X = pts(i).X
             Profil(i).Y = pts(i).Y
         Next
+        If pts.Count > 0 Then
+            xmin = pts.Min(Function(p) p.X) : xmax = pts.Max(Function(p) p.X)
+            ymin = pts.Min(Function(p) p.Y) : ymax = pts.Max(Function(p) p.Y)
+        End If
         Return pts.Count
     End Function
 

@@ -1,3 +1,5 @@
+Imports System.Reflection
+
 ''' <summary>
 ''' The start: the licence notice and the main window.
 ''' </summary>
@@ -46,9 +48,9 @@ Public Class StartTests
             RemoveHandler Application.Idle, started
             Threading.Thread.CurrentThread.CurrentCulture = system
             ' The start's error handlers go with it.
-            Dim handler As Reflection.MethodInfo = GetType(AppStartup).GetMethod("OnThreadException", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+            Dim handler As MethodInfo = GetType(AppStartup).GetMethod("OnThreadException", BindingFlags.NonPublic Or BindingFlags.Static)
             RemoveHandler Application.ThreadException, CType([Delegate].CreateDelegate(GetType(Threading.ThreadExceptionEventHandler), handler), Threading.ThreadExceptionEventHandler)
-            handler = GetType(AppStartup).GetMethod("UnhandledExceptionEventRaised", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+            handler = GetType(AppStartup).GetMethod("UnhandledExceptionEventRaised", BindingFlags.NonPublic Or BindingFlags.Static)
             RemoveHandler AppDomain.CurrentDomain.UnhandledException, CType([Delegate].CreateDelegate(GetType(UnhandledExceptionEventHandler), handler), UnhandledExceptionEventHandler)
         End Try
         Assert.Equal(80, loaded.nbPts)
@@ -86,7 +88,7 @@ Public Class StartTests
             failure = ex
         End Try
         Try
-            Dim handler As Reflection.MethodInfo = GetType(AppStartup).GetMethod("OnThreadException", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+            Dim handler As MethodInfo = GetType(AppStartup).GetMethod("OnThreadException", BindingFlags.NonPublic Or BindingFlags.Static)
             Dim seen As List(Of String) = Answering(Sub() handler.Invoke(Nothing, {Nothing, New Threading.ThreadExceptionEventArgs(failure)}))
             Assert.Contains(seen, Function(s) s.StartsWith("An unexpected error occurred"))
         Finally
