@@ -547,7 +547,7 @@ Partial Public Module AeroPlaneModule
     Public Const minRe As Integer = 10000
 
     Public PolarFoil(1) As MyFoilPolar '0 --> foil "from" de la comparaison, 1 --> foil "with"
-    Public Polar(7) As MyFoilPolar ' Table de travail et de consultation des polaires
+    Public Polar(PolarCount) As MyFoilPolar ' Table de travail et de consultation des polaires
     Public PolarComp(1) As MyPolarComparison
 
     Public PlanePerfs(7) As MyPlanePerfs

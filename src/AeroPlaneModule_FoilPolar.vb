@@ -20,7 +20,7 @@ Partial Public Module AeroPlaneModule
             Dim k As Single
             Dim dt As DataTable
 
-            For i = 0 To 6
+            For i = 0 To ReynoldsCount
                 dt = Data(i)
 
                 For j = 1 To dt.Rows.Count - 1
@@ -52,10 +52,10 @@ Partial Public Module AeroPlaneModule
             Dim imax, i As Integer
             Dim idxD, idxU, Re1i As Integer
 
-            ' ReRef must hold seven ascending values. The lower index ends in 0..5, so the pair
-            ' Re1i, Re1i + 1 always exists; Re below ReRef(0) uses pair 0 and Re above ReRef(6)
-            ' uses pair 5.
-            imax = 5
+            ' ReRef must hold seven ascending values. The lower index ends in 0..ReynoldsCount - 1,
+            ' so the pair Re1i, Re1i + 1 always exists; Re below ReRef(0) uses pair 0 and Re above
+            ' ReRef(ReynoldsCount) uses pair ReynoldsCount - 1.
+            imax = ReynoldsCount - 1
             For i = 0 To imax
                 If Re < ReRef(i + 1) Or i = imax Then
                     Re1i = i
@@ -119,14 +119,14 @@ Partial Public Module AeroPlaneModule
             ClMaxxx = (ClMaxu - ClMaxd) / (1 / (Re2 ^ 0.5) - 1 / (Re1 ^ 0.5))
             ClMax0 = ClMaxd - ClMaxxx / (Re1 ^ 0.5)
 
-            If Re < ReRef(6) Then
+            If Re < ReRef(ReynoldsCount) Then
                 Cd = Cd0 + Cdxx / (Re ^ 0.5)
                 ClMaxRe = ClMax0 + ClMaxxx / (Re ^ 0.5)
 
             Else
                 ' Above the highest reference Re, the upper table's Cd is scaled by
-                ' (ReRef(6)/Re)^0.2. Twice ReRef(6) gives a factor of about 0.87.
-                Cd = Cdu * (ReRef(6) / Re) ^ 0.2
+                ' (ReRef(ReynoldsCount)/Re)^0.2. Twice that Re gives a factor of about 0.87.
+                Cd = Cdu * (ReRef(ReynoldsCount) / Re) ^ 0.2
                 ClMaxRe = ClMaxu
             End If
             If Cl > ClMaxRe Then
@@ -149,7 +149,7 @@ Partial Public Module AeroPlaneModule
             Dim imax, i As Integer
             Dim idxD, idxU, Re1i As Integer
 
-            imax = 5
+            imax = ReynoldsCount - 1
             For i = 0 To imax
                 If Re < ReRef(i + 1) Or i = imax Then
                     Re1i = i
@@ -200,7 +200,7 @@ Partial Public Module AeroPlaneModule
             Clxx = (Clu - Cld) / (1 / (Re2 ^ 0.5) - 1 / (Re1 ^ 0.5))
             Cl0 = Cld - Clxx / (Re1 ^ 0.5)
 
-            If Re < ReRef(6) Then
+            If Re < ReRef(ReynoldsCount) Then
                 Cl = Cl0 + Clxx / (Re ^ 0.5)
             Else
                 Cl = Clu
@@ -220,7 +220,7 @@ Partial Public Module AeroPlaneModule
             Dim imax, i As Integer
             Dim idxD, idxU, Re1i As Integer
 
-            imax = 5
+            imax = ReynoldsCount - 1
             For i = 0 To imax
                 If Re < ReRef(i + 1) Or i = imax Then
                     Re1i = i
@@ -271,7 +271,7 @@ Partial Public Module AeroPlaneModule
             Cmxx = (Cmu - Cmd) / (1 / (Re2 ^ 0.5) - 1 / (Re1 ^ 0.5))
             Cm0 = Cmd - Cmxx / (Re1 ^ 0.5)
 
-            If Re < ReRef(6) Then
+            If Re < ReRef(ReynoldsCount) Then
                 Cm = Cm0 + Cmxx / (Re ^ 0.5)
             Else
                 Cm = Cmu
@@ -298,7 +298,7 @@ Partial Public Module AeroPlaneModule
             Dim idxD, idxU, Re1i As Integer
             Dim AlphaMaxd, AlphaMaxu, maxCld, maxClu, Re1, Re2 As Single
 
-            imax = 5
+            imax = ReynoldsCount - 1
             ' Unlike Cl, Cd and Cm, this uses <=, so an Re equal to a reference value picks the
             ' pair where it is the upper end.
             For i = 0 To imax
@@ -389,14 +389,14 @@ Partial Public Module AeroPlaneModule
             maxClxx = (maxClu - maxCld) / (1 / (Re2 ^ 0.5) - 1 / (Re1 ^ 0.5))
             maxCl0 = maxCld - maxClxx / Re1 ^ 0.5
 
-            If Re < ReRef(6) Then
+            If Re < ReRef(ReynoldsCount) Then
                 Cl = Cl0 + Clxx / (Re ^ 0.5)
                 Cd = Cd0 + Cdxx / (Re ^ 0.5)
                 Cm = Cm0 + Cmxx / (Re ^ 0.5)
                 maxCl = maxCl0 + maxClxx / (Re ^ 0.5)
             Else
                 Cl = Clu
-                Cd = Cdu * (ReRef(6) / Re) ^ 0.2
+                Cd = Cdu * (ReRef(ReynoldsCount) / Re) ^ 0.2
                 Cm = Cmu
                 maxCl = maxClu
             End If
@@ -482,9 +482,9 @@ Partial Public Module AeroPlaneModule
         ''' Holds eight polars. ckb_ReRef has one flag per reference Re, and the interpolation
         ''' arrays have three entries each.
         ''' </summary>
-        Public Polars(7) As MyFoilPolar
+        Public Polars(PolarCount) As MyFoilPolar
         Public UserNote As String
-        Public ckb_ReRef(6) As Boolean
+        Public ckb_ReRef(ReynoldsCount) As Boolean
         Public ckb_ReInterpol(2) As Boolean
         Public txb_ReInterpol(2) As Single
 
@@ -493,7 +493,7 @@ Partial Public Module AeroPlaneModule
             Dim i As Integer
 
             ' Every slot is filled, so a new comparison never holds Nothing in Polars.
-            For i = 0 To 7
+            For i = 0 To PolarCount
                 Polars(i) = New MyFoilPolar
             Next
         End Sub

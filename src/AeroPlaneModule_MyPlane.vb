@@ -135,7 +135,7 @@ Partial Public Module AeroPlaneModule
                         wdEps1 = Av - Wings(1).YRotations(0) + Wings(3).YRotations(0)
 
                         ' following code is to evaluate the change of epsilon 3
-                        Dim deda As Single = CSng(0.10966227203607559 * (wdEps1 - Wings(3).meanAlpha0) * Wings(3).Aa2(0))
+                        Dim deda As Single = CSng(dCldAlpha * (wdEps1 - Wings(3).meanAlpha0) * Wings(3).Aa2(0))
                         Eps3 = 9.118906F * epsilon3 * deda / Wings(3).Aa2(0)
                         vc_v3_2 = Wings(3).ENV_P / Wings(1).ENV_P
                     End If
@@ -145,9 +145,9 @@ Partial Public Module AeroPlaneModule
                 Dim Alpha(3) As Single
                 ' Alpha() holds linear lift coefficients, not angles. Alpha(0) is the plane total
                 ' referenced to the main wing area and sizes both speed and lift.
-                Alpha(1) = CSng(0.10966227203607559 * (Av - Wings(1).meanAlpha0) * Wings(1).Aa2(0))
+                Alpha(1) = CSng(dCldAlpha * (Av - Wings(1).meanAlpha0) * Wings(1).Aa2(0))
                 Alpha(2) = 0.0
-                Alpha(3) = CSng(0.10966227203607559 * (wdEps1 - Wings(3).meanAlpha0) * Wings(3).Aa2(0))
+                Alpha(3) = CSng(dCldAlpha * (wdEps1 - Wings(3).meanAlpha0) * Wings(3).Aa2(0))
 
                 Alpha(0) = Alpha(1) + If(Wings(3).PanelAreas(0) > 0, kS3S1 * Alpha(3), 0)
 

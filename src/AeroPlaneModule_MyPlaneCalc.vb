@@ -261,7 +261,7 @@ Partial Public Module AeroPlaneModule
 
                     ' Calc Laitone equivalent alpha at canard rear location
                     Alpha = CSng(Alpha0 - Wings(1).YRotations(0) + Wings(3).YRotations(0))
-                    meanAoaC = CSng(0.10966227203607559 * (Alpha - Wings(3).meanAlpha0) * Wings(3).Aa2(0))
+                    meanAoaC = CSng(dCldAlpha * (Alpha - Wings(3).meanAlpha0) * Wings(3).Aa2(0))
                     eSurface = 9.118906! * epsilon3 * meanAoaC / Wings(3).Aa2(0)
                     ratioP = CSng(Wings(3).ENV_P / Wings(1).ENV_P)
 

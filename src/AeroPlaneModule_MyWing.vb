@@ -311,7 +311,7 @@ Partial Module AeroPlaneModule
             Dim DihedLoc As Integer
             ' A root rotation below 90 degrees means a mirrored wing, so each panel counts twice.
             ' Otherwise it is a single surface whose dihedral is taken relative to FinCriteria.
-            If Xrot(0) < 90 Then
+            If Xrot(0) < FinCriteria Then
                 symm = 2
                 DihedLoc = 0
             Else
@@ -374,10 +374,10 @@ Partial Module AeroPlaneModule
                     TEtwist(i) = If(i > 0, YRotations(i), 0)
                     LEptsX_P(i) = If(i > 0, LEptsX_P(i - 1) + PanelLengths(i) * Math.Cos(DihedralAngles(i - 1)), 0)
                     If Not IsNothing(FoilPolars(i)) Then
-                        ' Only index 6 of the foil's zero-lift angle and zero moment is used. A
-                        ' missing polar leaves 0 at that station.
-                        CHalpha0(i) = FoilPolars(i).Alpha0(6)
-                        CHcm0(i) = FoilPolars(i).Cm0(6)
+                        ' Only the last Reynolds index of the foil's zero-lift angle and zero
+                        ' moment is used. A missing polar leaves 0 at that station.
+                        CHalpha0(i) = FoilPolars(i).Alpha0(ReynoldsCount)
+                        CHcm0(i) = FoilPolars(i).Cm0(ReynoldsCount)
                     End If
                 Next
                 Dim CubicSpline As New Interpol.CubicSplineCurve
@@ -395,7 +395,7 @@ Partial Module AeroPlaneModule
                 LinearSpline.InterpolXY(True, LEptsX_F, TEtwist, LESptsX_F, TEStwist)
                 LinearSpline.InterpolXY(True, LEptsX_F, CHalpha0, LESptsX_F, CHSalpha0)
                 LinearSpline.InterpolXY(True, LEptsX_F, CHcm0, LESptsX_F, CHScm0)
-                If Xrot(0) < 90 And init.Kuchemann Then
+                If Xrot(0) < FinCriteria And init.Kuchemann Then
 
                     Dim tt, sdpos As Integer
                     Dim D2() As Object
@@ -547,7 +547,7 @@ Partial Module AeroPlaneModule
             If EndPanel = 0 OrElse PanelAreas2(0) <= 0 Then Exit Sub
 
             ' A mirrored wing spans both halves (ENV_F); a single surface spans its own length from the root.
-            Dim mirrored As Boolean = Xrot(0) < 90
+            Dim mirrored As Boolean = Xrot(0) < FinCriteria
             Dim span As Double = ENV_F
             Dim width As Double = span / (n + 1)
             Dim sref As Double = PanelAreas2(0) * 10000

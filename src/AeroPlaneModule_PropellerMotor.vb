@@ -43,10 +43,10 @@ Partial Public Module AeroPlaneModule
                 Dim C_ As Single
                 Dim rx_ As Single
                 Select Case Shape
-                    Case MyShape(0) : C_ = MaxAlpha 'Ellipse
-                    Case MyShape(1) : C_ = 2 'Pill (elongated round)
-                    Case MyShape(2) : C_ = 1 'Elongated square
-                    Case Else : C_ = 100 'Rectangle
+                    Case MyShape(0) : C_ = 10 'Sharp corners
+                    Case MyShape(1) : C_ = 2 'Rounded corners
+                    Case MyShape(2) : C_ = 1 'Ovoid
+                    Case Else : C_ = 100 'Nearly square corners
                 End Select
                 ' CInt rounds half to even. For example, 60 by 40 as a pill gives 40/4 = 10. A
                 ' rectangle gives 0.2, which rounds to 0, so the Max keeps a 1-unit radius.
@@ -415,8 +415,8 @@ Partial Public Module AeroPlaneModule
             Qual = MyQual(1)
             Load = MyLoad(1)
             GearRatio = 1
-            Voltage = MaxAlpha
-            Current = MaxAlpha
+            Voltage = 10
+            Current = 10
             BattCap = 1500
         End Sub
 

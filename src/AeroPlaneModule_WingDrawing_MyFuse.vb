@@ -95,12 +95,12 @@ Partial Public Module AeroPlaneModule
 
                 For i = 0 To EndPanel
                     ' Each point extends the previous one by PanelLengths(i) at the dihedral of
-                    ' panel i-1, taken in radians. When Xrot(0) >= 90 the angle is shifted by
-                    ' pi/2, so a zero dihedral draws straight up.
-                    Points(i).X = If(i > 0, Points(i - 1).X + PanelLengths(i) * Math.Cos(DihedralAngles(i - 1) - If(Xrot(0) >= 90, Math.PI / 2, 0)), Ypos)
+                    ' panel i-1, taken in radians. When Xrot(0) >= FinCriteria the angle is
+                    ' shifted by pi/2, so a zero dihedral draws straight up.
+                    Points(i).X = If(i > 0, Points(i - 1).X + PanelLengths(i) * Math.Cos(DihedralAngles(i - 1) - If(Xrot(0) >= FinCriteria, Math.PI / 2, 0)), Ypos)
                     ' Y is negated because screen Y grows downward. Example: length 500 at 0.1 rad
                     ' gives dX 497.5 and dY -49.9, which is upward on screen.
-                    Points(i).Y = If(i > 0, Points(i - 1).Y + PanelLengths(i) * Math.Sin(-DihedralAngles(i - 1) - If(Xrot(0) >= 90, Math.PI / 2, 0)), -Zpos)
+                    Points(i).Y = If(i > 0, Points(i - 1).Y + PanelLengths(i) * Math.Sin(-DihedralAngles(i - 1) - If(Xrot(0) >= FinCriteria, Math.PI / 2, 0)), -Zpos)
                 Next
 
                 For i = 0 To EndPanel - 1
@@ -121,7 +121,7 @@ Partial Public Module AeroPlaneModule
             Dim PointsR(1) As PointF
 
             If EndPanel > 0 Then
-                If Xrot(0) < 90 Then
+                If Xrot(0) < FinCriteria Then
                     PointsR(0).X = Zpos
                     PointsR(0).Y = Xpos
                 Else
@@ -132,9 +132,9 @@ Partial Public Module AeroPlaneModule
                 PointsR(1).X = PointsR(0).X + Chords(0) * Math.Sin(-YRotations(0) * Math.PI / 180)
                 PointsR(1).Y = PointsR(0).Y + Chords(0) * Math.Cos(YRotations(0) * Math.PI / 180)
 
-                ' When Xrot(0) >= 90 the chord is drawn twice, offset by -Ypos and +Ypos, once for
-                ' each mirrored half.
-                If Xrot(0) < 90 Then
+                ' When Xrot(0) >= FinCriteria the chord is drawn twice, offset by -Ypos and
+                ' +Ypos, once for each mirrored half.
+                If Xrot(0) < FinCriteria Then
                     g.DrawLine(p, PointsR(0).X, PointsR(0).Y, PointsR(1).X, PointsR(1).Y)
                 Else
                     g.DrawLine(p, PointsR(0).X - Ypos, PointsR(0).Y, PointsR(1).X - Ypos, PointsR(1).Y)
@@ -153,7 +153,7 @@ Partial Public Module AeroPlaneModule
         ''' </summary>
         Public Sub WriteDXF(ByRef sb As System.Text.StringBuilder, ByVal DecX As Single, ByVal DecY As Single)
             If EndPanel = 0 Then Exit Sub
-            Dim mirrored As Boolean = Xrot(0) < 90
+            Dim mirrored As Boolean = Xrot(0) < FinCriteria
             Dim n As Integer = VLMstepL
             Dim outline(2 * n + 1) As Point2Ddbl
             For i As Integer = 0 To n
@@ -399,7 +399,7 @@ Partial Public Module AeroPlaneModule
             ReFuse = 70 * SectionLength * Speed
 
             ' Linear in Alpha. The sign follows CGpos - TransitionX, and CMAa must not be 0.
-            FuseMomentCg = Alpha * 0.10966227203607559 * CgFactor * (CGpos - TransitionX) / CMAa
+            FuseMomentCg = Alpha * dCldAlpha * CgFactor * (CGpos - TransitionX) / CMAa
 
             Dim mykCx, mykDa As Single
 
@@ -462,7 +462,7 @@ Partial Public Module AeroPlaneModule
                 ' corners. r is never below 1. Example: 80 x 100 ovoid gives r = 40.
                 Select Case Shape
                     Case MyShape(0)
-                        mx = MaxAlpha
+                        mx = 10
                     Case MyShape(1)
                         mx = 2
                     Case MyShape(2)

@@ -336,9 +336,9 @@ Partial Friend Class Form05_FoilGeo
             If LEradMod Then foil(1).LEradPos = CSng(Val(InputBox(txt_BlendLE(LangIndex), "", 30)))
             If TEgapMod Then foil(1).TEgapPos = CSng(Val(InputBox(txt_BlendTE(LangIndex), "", 70)))
 
-            ' The point count is held between 21 and 160.
-            If foil(1).nbPts < 21 Then foil(1).nbPts = 21
-            If foil(1).nbPts > 160 Then foil(1).nbPts = 160
+            ' The point count is held between Foil_MinPts and Foil_MaxPts.
+            If foil(1).nbPts < Foil_MinPts Then foil(1).nbPts = Foil_MinPts
+            If foil(1).nbPts > Foil_MaxPts Then foil(1).nbPts = Foil_MaxPts
             ' Here the flags, not the values, are reset, and they stay set this way for the update
             ' below.
             If foil(1).Ep < 1 Then EpMod = False

@@ -60,9 +60,9 @@ Partial Friend Class Form05_FoilGeo
     End Sub
 
     Private Sub btn_SaveFoilClick(sender As Object, e As EventArgs)
-        ' More than 21 items means the name row plus more than 20 points; smaller lists are not
-        ' saved or processed.
-        If ltb_FoilPoints.Items.Count > 21 Then
+        ' More than Foil_MinPts items means the name row plus at least Foil_MinPts points; smaller
+        ' lists are not saved or processed.
+        If ltb_FoilPoints.Items.Count > Foil_MinPts Then
             foil(1).Name = ltb_FoilPoints.Items(0)
             WriteFoil(foil(1).Name)
         End If
@@ -70,7 +70,7 @@ Partial Friend Class Form05_FoilGeo
     End Sub
 
     Private Sub btn_SaveDxfFoilClick(sender As Object, e As EventArgs)
-        If ltb_FoilPoints.Items.Count > 21 Then
+        If ltb_FoilPoints.Items.Count > Foil_MinPts Then
             foil(1).WriteFoilDXF(ckb_DXFtext.Checked)
         End If
     End Sub
@@ -151,7 +151,7 @@ Partial Friend Class Form05_FoilGeo
     End Sub
 
     Private Sub btn_AddFlapClick(sender As Object, e As EventArgs)
-        If ltb_FoilPoints.Items.Count > 21 Then
+        If ltb_FoilPoints.Items.Count > Foil_MinPts Then
             Dim hpos As Single = Val(InputBox(txt_FlapHingePos(LangIndex), , 25))
             ' Hinge position must be 10..50 % and deflection at most ±60°; any other value aborts
             ' without touching the foil.
@@ -168,7 +168,7 @@ Partial Friend Class Form05_FoilGeo
     End Sub
 
     Private Sub btn_UnitClick(sender As Object, e As EventArgs)
-        If ltb_FoilPoints.Items.Count > 21 Then
+        If ltb_FoilPoints.Items.Count > Foil_MinPts Then
             WriteFoil("tmp")
             XfoilUnitDero("tmp", "UNIT")
             LoadFoil("tmp", ckb_Confirm.Checked)
@@ -177,7 +177,7 @@ Partial Friend Class Form05_FoilGeo
     End Sub
 
     Private Sub btn_DerotateClick(sender As Object, e As EventArgs)
-        If ltb_FoilPoints.Items.Count > 21 Then
+        If ltb_FoilPoints.Items.Count > Foil_MinPts Then
             ' Average height of the first and last points, i.e. the trailing edge's distance from
             ' the chord line. Example: Y = 0.03 and 0.01 gives 0.02, which is over 0.01, so the
             ' user must confirm before derotating.
@@ -194,7 +194,7 @@ Partial Friend Class Form05_FoilGeo
 
 
     Private Sub btn_SmoothClick(sender As Object, e As EventArgs)
-        If ltb_FoilPoints.Items.Count > 21 Then
+        If ltb_FoilPoints.Items.Count > Foil_MinPts Then
             WriteFoil("tmp")
             XfoilSmooth("tmp")
             LoadFoil("tmp", ckb_Confirm.Checked)
@@ -203,12 +203,12 @@ Partial Friend Class Form05_FoilGeo
     End Sub
 
     Private Sub btn_FlipFoilClick(sender As Object, e As EventArgs)
-        If ltb_FoilPoints.Items.Count > 21 Then FlipFoil()
+        If ltb_FoilPoints.Items.Count > Foil_MinPts Then FlipFoil()
         FoilUnsaved = True
     End Sub
 
     Private Sub btn_PolarMakeClick(sender As Object, e As EventArgs)
-        If ltb_FoilPoints.Items.Count > 21 Then XfoilPolars()
+        If ltb_FoilPoints.Items.Count > Foil_MinPts Then XfoilPolars()
         PolarUnsaved = True
     End Sub
 
@@ -491,7 +491,7 @@ Partial Friend Class Form05_FoilGeo
         ' nbPts is the last index, not the count. The lower loop starts at index BEZIER_pts, so
         ' its first point overwrites the last point of the upper loop and that shared point
         ' appears only once.
-        foil(1).nbPts = 160
+        foil(1).nbPts = 2 * BEZIER_pts
         ReDim foil(1).Pts(foil(1).nbPts)
 
         ' The upper arrays are read in reverse so the list runs across the upper surface and then

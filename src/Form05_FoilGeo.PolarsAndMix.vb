@@ -88,9 +88,9 @@ Partial Friend Class Form05_FoilGeo
 
             WriteFoil("tmp")
 
-            ' Seven runs, j = 0 to 6. Each one uses ReRef(j) and fills Data(j), matching the seven
-            ' Reynolds values in the log header.
-            For j = 0 To 6
+            ' Seven runs, j = 0 to ReynoldsCount. Each one uses ReRef(j) and fills Data(j), matching
+            ' the seven Reynolds values in the log header.
+            For j = 0 To ReynoldsCount
                 Re = PolarFoil(1).ReRef(j)
 
                 ltb_PolData.Items.Add("Reynolds = " & Re)

@@ -25,12 +25,12 @@ Partial Class Form05_FoilGeo
     Dim xValuesDn As Double() = {0, 0.01, 0.1, 0.2, 0.4, 0.6, 0.8, 1}
     Dim yValuesDn As Double() = {0, -0.02, -0.03, -0.035, -0.03, -0.02, -0.01, 0}
     ''' <summary>
-    ''' A VB bound of 80 gives 81 elements, indices 0..80.
+    ''' A VB bound of BEZIER_pts (80) gives 81 elements, indices 0..80.
     ''' </summary>
-    Dim ptXup(80) As Double
-    Dim ptYup(80) As Double
-    Dim ptXdn(80) As Double
-    Dim ptYdn(80) As Double
+    Dim ptXup(BEZIER_pts) As Double
+    Dim ptYup(BEZIER_pts) As Double
+    Dim ptXdn(BEZIER_pts) As Double
+    Dim ptYdn(BEZIER_pts) As Double
     Dim FoilBezier As New BezierCurve
     Dim rawPolar As New System.Text.StringBuilder
     Dim TriggDist As Single = 4.0F
@@ -109,9 +109,9 @@ Partial Class Form05_FoilGeo
         txb_XtrTop.Text = CStr(100)
         txb_XtrBot.Text = CStr(100)
 
-        txb_AlphaMin.Text = CStr(-5.0F)
-        txb_AlphaMax.Text = CStr(10.0F)
-        txb_AlphaStep.Text = CStr(0.5F)
+        txb_AlphaMin.Text = CStr(MinAlpha)
+        txb_AlphaMax.Text = CStr(MaxAlpha)
+        txb_AlphaStep.Text = CStr(StepAlpha)
         foil(0) = New MyFoil()
         foil(1) = New MyFoil()
         foil(2) = New MyFoil()

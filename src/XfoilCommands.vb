@@ -45,11 +45,11 @@ Module XfoilCommands
                 End If
             End With
 
-            ' IsTimeOut becomes True when the process is still running after 10000 ms (10 s), and
+            ' IsTimeOut becomes True when the process is still running after TimeOut ms (10 s), and
             ' the process is then killed.
             myProcess.Start()
             ' Waiting for the end of the process started.
-            IsTimeOut = Not myProcess.WaitForExit(10000)
+            IsTimeOut = Not myProcess.WaitForExit(TimeOut)
             ' If the process is running after the timeout.
             If IsTimeOut Then
                 ' Kill the process, and the xfoil it started, which outlives cmd.
@@ -350,7 +350,7 @@ Module XfoilCommands
         PrintLine(1, "")
         PrintLine(1, "TYPE 1")
         PrintLine(1, "VISC " & Reynolds)
-        PrintLine(1, "ITER " & 80)
+        PrintLine(1, "ITER " & ITER)
         PrintLine(1, "PACC")
         ' Points are accumulated in polar.txt. The blank line that follows declines a dump file.
         PrintLine(1, "polar.txt")
@@ -387,7 +387,7 @@ Module XfoilCommands
         PrintLine(1, "XTR " & XtrTop / 100 & " " & XtrBot / 100)
         PrintLine(1, "")
         PrintLine(1, "VISC " & Reynolds)
-        PrintLine(1, "ITER " & 80)
+        PrintLine(1, "ITER " & ITER)
         PrintLine(1, "ALFA " & Alpha)
         PrintLine(1, "CPx")
         PrintLine(1, "DUMP bl.txt")
