@@ -43,7 +43,7 @@ Partial Public Module AeroPlaneModule
             Dim wdEps1 As Single
             Dim Rho As Single = PerfsSettings.Rho
             Dim Eps3 As Single = 0
-            Dim vc_v3_2 As Single = 1.0
+            Dim ratioP As Single = 1.0
 
             '---------------------------------------------------------------------------
             ' definition of loop boundaries
@@ -125,7 +125,7 @@ Partial Public Module AeroPlaneModule
                 If Wings(3).PanelAreas2(0) > 0 Then ' only if horizontal tail exists
                     ' TailVolume selects the downwash model. A non-negative value subtracts the
                     ' wing 1 downwash from the tail alpha. A negative value keeps the raw angle
-                    ' and instead passes Eps3 and vc_v3_2 to the wing 1 VLM below; in the
+                    ' and instead passes Eps3 and ratioP to the wing 1 VLM below; in the
                     ' non-negative case those stay at 0 and 1.
                     If TailVolume >= 0 Then
                         wdEps1 = CSng(Av - Wings(1).YRotations(0) + Wings(3).YRotations(0) - epsilon1 * (Av - Wings(1).meanAlpha0))
@@ -137,7 +137,7 @@ Partial Public Module AeroPlaneModule
                         ' following code is to evaluate the change of epsilon 3
                         Dim deda As Single = CSng(dCldAlpha * (wdEps1 - Wings(3).meanAlpha0) * Wings(3).Aa2(0))
                         Eps3 = 9.118906F * epsilon3 * deda / Wings(3).Aa2(0)
-                        vc_v3_2 = Wings(3).ENV_P / Wings(1).ENV_P
+                        ratioP = Wings(3).ENV_P / Wings(1).ENV_P
                     End If
                 End If
 
@@ -210,7 +210,7 @@ Partial Public Module AeroPlaneModule
                     End If
 
                     ' update of current wing 1 because of the roll alpha change
-                    If Wings(1).PanelAreas2(0) > 0 Then Wings(1).CalcVLM(Av, Speed, cgpos, Eps3, vc_v3_2, 1)
+                    If Wings(1).PanelAreas2(0) > 0 Then Wings(1).CalcVLM(Av, Speed, cgpos, Eps3, ratioP, 1)
 
                     '----------------------------------------------------------
                     'update current tail alpha because of the wing 1 downwash
@@ -388,24 +388,24 @@ iAlpha_Suite:
                 'just calculate dCmCG versus Cl from the origine...
                 '--------------------------------------------------------------------------------------
 
-                Dim dummy1(PerfsDatas.Length - 1) As Double
-                Dim dummy2(PerfsDatas.Length - 1) As Double
-                Dim dummy3(PerfsDatas.Length - 1) As Double
-                Dim dummy4(PerfsDatas.Length - 1) As Double
-                Dim dummy5(PerfsDatas.Length - 1) As Double
-                Dim dummy6(PerfsDatas.Length - 1) As Double
-                Dim dummy7(PerfsDatas.Length - 1) As Double
+                Dim CmCG_Ds(PerfsDatas.Length - 1) As Double
+                Dim CmCG_Ls(PerfsDatas.Length - 1) As Double
+                Dim CmCG_Ns(PerfsDatas.Length - 1) As Double
+                Dim Alphas(PerfsDatas.Length - 1) As Double
+                Dim Cl_Ds(PerfsDatas.Length - 1) As Double
+                Dim Cl_Ls(PerfsDatas.Length - 1) As Double
+                Dim Cl_Ns(PerfsDatas.Length - 1) As Double
 
                 For i As Integer = 0 To PerfsDatas.Length - 1
 
-                    dummy1(i) = PerfsDatas(i).CmCG_D
-                    dummy2(i) = PerfsDatas(i).CmCG_L
-                    dummy3(i) = PerfsDatas(i).CmCG_N
+                    CmCG_Ds(i) = PerfsDatas(i).CmCG_D
+                    CmCG_Ls(i) = PerfsDatas(i).CmCG_L
+                    CmCG_Ns(i) = PerfsDatas(i).CmCG_N
 
-                    dummy4(i) = PerfsDatas(i).Alpha
-                    dummy5(i) = PerfsDatas(i).Cl_D
-                    dummy6(i) = PerfsDatas(i).Cl_L
-                    dummy7(i) = PerfsDatas(i).Cl_N
+                    Alphas(i) = PerfsDatas(i).Alpha
+                    Cl_Ds(i) = PerfsDatas(i).Cl_D
+                    Cl_Ls(i) = PerfsDatas(i).Cl_L
+                    Cl_Ns(i) = PerfsDatas(i).Cl_N
 
                 Next
 
@@ -415,13 +415,13 @@ iAlpha_Suite:
                 Dim nLin As New Interpol.LinearCurve
                 ' Each interpolation is taken at 0.0 of a CmCG series. The _D results are in alpha
                 ' units and are subtracted from Alpha below; the _dC results are in Cl units.
-                Dim ix1_D = nLin.InterpolY(dummy1, dummy4, 0.0)
-                Dim ix2_D = nLin.InterpolY(dummy2, dummy4, 0.0)
-                Dim ix3_D = nLin.InterpolY(dummy3, dummy4, 0.0)
+                Dim ix1_D = nLin.InterpolY(CmCG_Ds, Alphas, 0.0)
+                Dim ix2_D = nLin.InterpolY(CmCG_Ls, Alphas, 0.0)
+                Dim ix3_D = nLin.InterpolY(CmCG_Ns, Alphas, 0.0)
 
-                Dim ix1_dC = nLin.InterpolY(dummy1, dummy5, 0.0)
-                Dim ix2_dC = nLin.InterpolY(dummy2, dummy6, 0.0)
-                Dim ix3_dC = nLin.InterpolY(dummy3, dummy7, 0.0)
+                Dim ix1_dC = nLin.InterpolY(CmCG_Ds, Cl_Ds, 0.0)
+                Dim ix2_dC = nLin.InterpolY(CmCG_Ls, Cl_Ls, 0.0)
+                Dim ix3_dC = nLin.InterpolY(CmCG_Ns, Cl_Ns, 0.0)
 
                 ' dAlpha is not declared in this method. Setting it True makes the loop below take
                 ' the alpha-based branch.
@@ -463,8 +463,8 @@ iAlpha_Suite:
             ElseIf PerfsType = "FixedLift" Then
                 PerfsDatas2 = CType(PerfsDatas.Clone, MyPlaneDatas())
             ElseIf PerfsType = "Climb" Or PerfsType = "PropMatch" Then
-                ' Climb and PropMatch results land in PerfsDatas3_, not in PerfsDatas3.
-                PerfsDatas3_ = CType(PerfsDatas.Clone, MyPlaneDatas())
+                ' Climb and PropMatch results land in ClimbSearchDatas, not in PerfsDatas3.
+                ClimbSearchDatas = CType(PerfsDatas.Clone, MyPlaneDatas())
             End If
 
             ' Also set when the search found no point; only the opening early exit leaves it
@@ -496,11 +496,11 @@ iAlpha_Suite:
             Motors(1).CurrentStep = Motors(1).Current
             Motors(1).CalcEta()
 
-            Dim eta As Single
+            Dim PropCurrent As Single
             Dim current As Single
             ' Reference value at zero airspeed from the call above. Each point's current is scaled
             ' by its ratio to this value.
-            Dim InitialEta As Single = Propellers(1).Pin / Motors(1).Efficiency / Motors(1).Voltage 'pele as puissance absorbee par les helices/rendement moteur*tension
+            Dim InitialCurrent As Single = Propellers(1).Pin / Motors(1).Efficiency / Motors(1).Voltage 'pele as puissance absorbee par les helices/rendement moteur*tension
 
             Dim Speed As Single
 
@@ -510,10 +510,10 @@ iAlpha_Suite:
                 Speed = Propellers(1).ReducedStaticSpeed * i / 20
 
                 Propellers(1).CalcPerf(NumMax, NumMin, Speed, PerfsSettings.Rho)
-                eta = Propellers(1).Pin / Motors(1).Efficiency / Motors(1).Voltage
+                PropCurrent = Propellers(1).Pin / Motors(1).Efficiency / Motors(1).Voltage
 
                 ' Example: at 80 % throttle the cube factor is 0.512.
-                current = CSng(Motors(1).Current * eta / InitialEta * ((Motors(1).Throttle / 100) ^ 3))
+                current = CSng(Motors(1).Current * PropCurrent / InitialCurrent * ((Motors(1).Throttle / 100) ^ 3))
 
                 ' At i = 0 this shrinks the array to one element, so a longer array from an
                 ' earlier run leaves no stale points.

@@ -398,7 +398,7 @@ Partial Module AeroPlaneModule
                 If Xrot(0) < FinCriteria And init.Kuchemann Then
 
                     Dim tt, sdpos As Integer
-                    Dim D2() As Object
+                    Dim kinkSweep() As Object
 
                     'Save LE Sweep on leading edge points
                     For i = 0 To EndPanel
@@ -410,18 +410,19 @@ Partial Module AeroPlaneModule
                         If sdpos = 0 Then sdpos += 1
                         Sweep(i) = Math.Atan((LESptsY(sdpos) - LESptsY(sdpos - 1)) / (LESptsX_F(sdpos) - LESptsX_F(sdpos - 1)))
                     Next i
-                    ReDim D2(EndPanel - 1)
+                    ReDim kinkSweep(EndPanel - 1)
 
                     If EndPanel > 1 Then
                         For i = 1 To EndPanel - 1
                             ' For straight-line outlines each inner kink gets half the change of
                             ' sweep between its neighbours; spline outlines get 0. The results go
-                            ' to D2 first, so every difference reads the unmodified Sweep values.
-                            If Not Spline Then D2(i) = (Sweep(i + 1) - Sweep(i)) / 2 Else D2(i) = 0
+                            ' to kinkSweep first, so every difference reads the unmodified Sweep
+                            ' values.
+                            If Not Spline Then kinkSweep(i) = (Sweep(i + 1) - Sweep(i)) / 2 Else kinkSweep(i) = 0
                         Next i
 
                         For i = 1 To EndPanel - 1
-                            Sweep(i) = D2(i)
+                            Sweep(i) = kinkSweep(i)
                         Next
                     End If
                     ' The tip keeps half its sweep with the sign reversed. The root value is left
@@ -794,19 +795,19 @@ Partial Module AeroPlaneModule
             CalcVLM(Alpha1, Speed, CGpos, Downwash1, SpanRatio, 0)
             ' The values are stored here because the next CalcVLM call overwrites meanCl_D,
             ' meanCl_L and meanCl_N.
-            Dim r1_1, r1_2, r1_3 As Object
-            r1_1 = meanCl_D
-            r1_2 = meanCl_L
-            r1_3 = meanCl_N
+            Dim Cl1_D, Cl1_L, Cl1_N As Object
+            Cl1_D = meanCl_D
+            Cl1_L = meanCl_L
+            Cl1_N = meanCl_N
             CalcVLM(Alpha2, Speed, CGpos, Downwash2, SpanRatio, 0)
-            Dim r2_1, r2_2, r2_3 As Object
-            r2_1 = meanCl_D
-            r2_2 = meanCl_L
-            r2_3 = meanCl_N
+            Dim Cl2_D, Cl2_L, Cl2_N As Object
+            Cl2_D = meanCl_D
+            Cl2_L = meanCl_L
+            Cl2_N = meanCl_N
             Dim DAlpha As Single = Alpha2 - Alpha1
-            LiftSlopePolar = (r2_1 - r1_1) / (DAlpha * dCldAlpha)
-            LiftSlopeLinear = (r2_2 - r1_2) / (DAlpha * dCldAlpha)
-            LiftSlopeNonLinear = (r2_3 - r1_3) / (DAlpha * dCldAlpha)
+            LiftSlopePolar = (Cl2_D - Cl1_D) / (DAlpha * dCldAlpha)
+            LiftSlopeLinear = (Cl2_L - Cl1_L) / (DAlpha * dCldAlpha)
+            LiftSlopeNonLinear = (Cl2_N - Cl1_N) / (DAlpha * dCldAlpha)
             ' After this call the fields hold the Alpha2 solution.
             CalcVLM(Alpha2, Speed, CGpos, Downwash2, SpanRatio, 0)
         End Sub

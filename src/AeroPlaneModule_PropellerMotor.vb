@@ -40,24 +40,24 @@ Partial Public Module AeroPlaneModule
             'Sections...
             If Height > 0 And Length > 0 Then
                 Dim O As Point = New Point(0, -Zpos)
-                Dim C_ As Single
-                Dim rx_ As Single
+                Dim mx As Single
+                Dim r As Single
                 Select Case Shape
-                    Case MyShape(0) : C_ = 10 'Sharp corners
-                    Case MyShape(1) : C_ = 2 'Rounded corners
-                    Case MyShape(2) : C_ = 1 'Ovoid
-                    Case Else : C_ = 100 'Nearly square corners
+                    Case MyShape(0) : mx = 10 'Sharp corners
+                    Case MyShape(1) : mx = 2 'Rounded corners
+                    Case MyShape(2) : mx = 1 'Ovoid
+                    Case Else : mx = 100 'Nearly square corners
                 End Select
                 ' CInt rounds half to even. For example, 60 by 40 as a pill gives 40/4 = 10. A
                 ' rectangle gives 0.2, which rounds to 0, so the Max keeps a 1-unit radius.
-                rx_ = Math.Max(1, CInt(Math.Min(Length, Height) / (2 * C_))) 'Just so to add a little bit of curves to the rectangle
+                r = Math.Max(1, CInt(Math.Min(Length, Height) / (2 * mx))) 'Just so to add a little bit of curves to the rectangle
                 DxfRoundedRectangleCentered(sb,
-                                            0, -DecY, Length, Height, rx_, 6, "CONTINUOUS")
+                                            0, -DecY, Length, Height, r, 6, "CONTINUOUS")
 
                 If Type = MyType(4) Then 'Hydravion
                     ' This outer outline is 1.75 times the width.
                     DxfRoundedRectangleCentered(sb,
-                                            0, -DecY, Length * 1.75, Height, rx_, 6, "CONTINUOUS")
+                                            0, -DecY, Length * 1.75, Height, r, 6, "CONTINUOUS")
                 End If
             End If
 
@@ -603,7 +603,7 @@ Partial Public Module AeroPlaneModule
         Public PerfsDatas1(0) As MyPlaneDatas 'Premier jeu de donnees aero proto general
         Public PerfsDatas2(0) As MyPlaneDatas
         Public PerfsDatas3(0) As MyPlaneDatas 'Jeu de donnees aéro du Study solve jusqu'à l'alpha cible
-        Friend PerfsDatas3_(0) As MyPlaneDatas
+        Friend ClimbSearchDatas(0) As MyPlaneDatas
 
         Sub New()
             Name = "New Plane"
@@ -623,7 +623,7 @@ Partial Public Module AeroPlaneModule
 
             PerfsDatas1(0) = New MyPlaneDatas
             PerfsDatas2(0) = New MyPlaneDatas
-            PerfsDatas3_(0) = New MyPlaneDatas
+            ClimbSearchDatas(0) = New MyPlaneDatas
             PerfsDatas3(0) = New MyPlaneDatas
 
         End Sub

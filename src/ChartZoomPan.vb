@@ -176,8 +176,8 @@ Partial Public Module ChartZoomPan
     End Sub
 
     Private Sub menuOpening(sender As Object, e As ComponentModel.CancelEventArgs)
-        Dim me_ As ContextMenuStrip = CType(sender, ContextMenuStrip)
-        Dim chart As DataVisualization.Charting.Chart = TryCast(me_.SourceControl, DataVisualization.Charting.Chart)
+        Dim menu As ContextMenuStrip = CType(sender, ContextMenuStrip)
+        Dim chart As DataVisualization.Charting.Chart = TryCast(menu.SourceControl, DataVisualization.Charting.Chart)
         ' Other code can clear openingAllowed to suppress the menu for this chart.
         If Not chart.Tag.openingAllowed Then e.Cancel = True
     End Sub
@@ -268,7 +268,7 @@ Partial Public Module ChartZoomPan
                 If mr Is Nothing Or mr.SourceControl Is Nothing Then Exit Sub
                 Dim chart As DataVisualization.Charting.Chart = TryCast(mr.SourceControl, DataVisualization.Charting.Chart)
 
-                Dim MsgBox_Inv As Boolean = False
+                Dim invalidInput As Boolean = False
                 Dim splitStr() As String
 
                 splitStr = mr_dd.Items("5.1").Text.Split(separator, StringSplitOptions.RemoveEmptyEntries)
@@ -283,7 +283,7 @@ Partial Public Module ChartZoomPan
                 Else
                     ' The box is refilled from the current axis values. Values with more than
                     ' DecimalLimit decimals are shown as "Auto".
-                    MsgBox_Inv = True
+                    invalidInput = True
                     ReDim splitStr(2)
                     splitStr(0) = CStr(chart.ChartAreas(0).AxisX.Minimum)
                     splitStr(1) = CStr(chart.ChartAreas(0).AxisX.Maximum)
@@ -300,7 +300,7 @@ Partial Public Module ChartZoomPan
                     chart.ChartAreas(0).AxisY.Maximum = If(IsNumeric(splitStr(1)), Val(splitStr(1)), Double.NaN)
                     chart.ChartAreas(0).AxisY.Interval = If(IsNumeric(splitStr(2)), Val(splitStr(2)), Double.NaN)
                 Else
-                    MsgBox_Inv = True
+                    invalidInput = True
                     ReDim splitStr(2)
                     splitStr(0) = CStr(chart.ChartAreas(0).AxisY.Minimum)
                     splitStr(1) = CStr(chart.ChartAreas(0).AxisY.Maximum)
@@ -318,7 +318,7 @@ Partial Public Module ChartZoomPan
                         chart.ChartAreas(0).AxisY2.Maximum = If(IsNumeric(splitStr(1)), Val(splitStr(1)), Double.NaN)
                         chart.ChartAreas(0).AxisY2.Interval = If(IsNumeric(splitStr(2)), Val(splitStr(2)), Double.NaN)
                     Else
-                        MsgBox_Inv = True
+                        invalidInput = True
                         ReDim splitStr(2)
                         splitStr(0) = CStr(chart.ChartAreas(0).AxisY2.Minimum)
                         splitStr(1) = CStr(chart.ChartAreas(0).AxisY2.Maximum)
@@ -332,7 +332,7 @@ Partial Public Module ChartZoomPan
 
                 ' All three axes are processed before this single message, so one bad box does not
                 ' stop the others from being applied.
-                If MsgBox_Inv Then MsgBox("Invalid input !")
+                If invalidInput Then MsgBox("Invalid input !")
 
                 SetAxisFormats(chart)
 
@@ -900,13 +900,13 @@ Partial Public Module ChartZoomPan
 
                 ' If the base minimum is above -0.05 and no non-empty series has a negative X, the
                 ' X minimum is forced to 0. For example, 0.3 becomes 0.
-                Dim IsTAByExtTemp As Boolean = If(xBaseMin > -0.05, True, False)
+                Dim xMinToZero As Boolean = xBaseMin > -0.05
                 For Each curSerie As DataVisualization.Charting.Series In chart.Series
                     If curSerie.Points.Count > 0 AndAlso curSerie.Points.FindMinByValue("X").XValue < 0 Then
-                        IsTAByExtTemp = False
+                        xMinToZero = False
                     End If
                 Next
-                If IsTAByExtTemp Then
+                If xMinToZero Then
                     xBaseMin = 0
                 End If
                 ' Limits within ±0.01 of zero snap to 0.

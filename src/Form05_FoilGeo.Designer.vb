@@ -327,7 +327,7 @@ Partial Class Form05_FoilGeo
         Me.txb_Foil_Ep.Size = New System.Drawing.Size(44, 23)
         Me.txb_Foil_Ep.TabIndex = 3
         AddHandler Me.txb_Foil_Ep.TextChanged, AddressOf Me.Foil_EpTextChanged
-        AddHandler Me.txb_Foil_Ep.KeyPress, AddressOf Me.Txtxb_1_KeyPress
+        AddHandler Me.txb_Foil_Ep.KeyPress, AddressOf Me.Txb_FoilDimension_KeyPress
         '
         'txb_Foil_EpPos
         '
@@ -337,7 +337,7 @@ Partial Class Form05_FoilGeo
         Me.txb_Foil_EpPos.Size = New System.Drawing.Size(44, 23)
         Me.txb_Foil_EpPos.TabIndex = 5
         AddHandler Me.txb_Foil_EpPos.TextChanged, AddressOf Me.Foil_EpPosTextChanged
-        AddHandler Me.txb_Foil_EpPos.KeyPress, AddressOf Me.Txtxb_1_KeyPress
+        AddHandler Me.txb_Foil_EpPos.KeyPress, AddressOf Me.Txb_FoilDimension_KeyPress
         '
         'lbl_01
         '
@@ -383,7 +383,7 @@ Partial Class Form05_FoilGeo
         Me.txb_Foil_CambPos.Size = New System.Drawing.Size(44, 23)
         Me.txb_Foil_CambPos.TabIndex = 6
         AddHandler Me.txb_Foil_CambPos.TextChanged, AddressOf Me.Foil_CambPosTextChanged
-        AddHandler Me.txb_Foil_CambPos.KeyPress, AddressOf Me.Txtxb_1_KeyPress
+        AddHandler Me.txb_Foil_CambPos.KeyPress, AddressOf Me.Txb_FoilDimension_KeyPress
         '
         'txb_Foil_Camb
         '
@@ -393,7 +393,7 @@ Partial Class Form05_FoilGeo
         Me.txb_Foil_Camb.Size = New System.Drawing.Size(44, 23)
         Me.txb_Foil_Camb.TabIndex = 4
         AddHandler Me.txb_Foil_Camb.TextChanged, AddressOf Me.Foil_CambTextChanged
-        AddHandler Me.txb_Foil_Camb.KeyPress, AddressOf Me.Txtxb_1_KeyPress
+        AddHandler Me.txb_Foil_Camb.KeyPress, AddressOf Me.Txb_FoilDimension_KeyPress
         '
         'lbl_05
         '
@@ -412,7 +412,7 @@ Partial Class Form05_FoilGeo
         Me.txb_Foil_nbPts.Size = New System.Drawing.Size(44, 23)
         Me.txb_Foil_nbPts.TabIndex = 2
         AddHandler Me.txb_Foil_nbPts.TextChanged, AddressOf Me.Foil_nbPtsTextChanged
-        AddHandler Me.txb_Foil_nbPts.KeyPress, AddressOf Me.Txtxb_2_KeyPress
+        AddHandler Me.txb_Foil_nbPts.KeyPress, AddressOf Me.Txb_FoilNbPts_KeyPress
         '
         'btn_AddFlap
         '
@@ -505,7 +505,7 @@ Partial Class Form05_FoilGeo
         Me.txb_Foil_TEgap.Size = New System.Drawing.Size(44, 23)
         Me.txb_Foil_TEgap.TabIndex = 7
         AddHandler Me.txb_Foil_TEgap.TextChanged, AddressOf Me.Foil_TEgapTextChanged
-        AddHandler Me.txb_Foil_TEgap.KeyPress, AddressOf Me.Txtxb_1_KeyPress
+        AddHandler Me.txb_Foil_TEgap.KeyPress, AddressOf Me.Txb_FoilDimension_KeyPress
         '
         'lbl_08
         '
@@ -551,7 +551,7 @@ Partial Class Form05_FoilGeo
         Me.txb_Foil_LErad.Size = New System.Drawing.Size(44, 23)
         Me.txb_Foil_LErad.TabIndex = 8
         AddHandler Me.txb_Foil_LErad.TextChanged, AddressOf Me.Foil_LEradTextChanged
-        AddHandler Me.txb_Foil_LErad.KeyPress, AddressOf Me.Txtxb_1_KeyPress
+        AddHandler Me.txb_Foil_LErad.KeyPress, AddressOf Me.Txb_FoilDimension_KeyPress
         '
         'btn_SplineToFoil
         '
@@ -990,7 +990,7 @@ Partial Class Form05_FoilGeo
         Me.txb_XtrBot.Size = New System.Drawing.Size(44, 23)
         Me.txb_XtrBot.TabIndex = 67
         AddHandler Me.txb_XtrBot.TextChanged, AddressOf Me.Txb_XtrBotTextChanged
-        AddHandler Me.txb_XtrBot.KeyPress, AddressOf Me.Txtxb_3_KeyPress
+        AddHandler Me.txb_XtrBot.KeyPress, AddressOf Me.Txb_XfoilSetting_KeyPress
         '
         'txb_XtrTop
         '
@@ -1000,7 +1000,7 @@ Partial Class Form05_FoilGeo
         Me.txb_XtrTop.Size = New System.Drawing.Size(44, 23)
         Me.txb_XtrTop.TabIndex = 65
         AddHandler Me.txb_XtrTop.TextChanged, AddressOf Me.Txb_XtrTopTextChanged
-        AddHandler Me.txb_XtrTop.KeyPress, AddressOf Me.Txtxb_3_KeyPress
+        AddHandler Me.txb_XtrTop.KeyPress, AddressOf Me.Txb_XfoilSetting_KeyPress
         '
         'txb_nCrit
         '
@@ -1010,7 +1010,7 @@ Partial Class Form05_FoilGeo
         Me.txb_nCrit.Size = New System.Drawing.Size(44, 23)
         Me.txb_nCrit.TabIndex = 62
         AddHandler Me.txb_nCrit.TextChanged, AddressOf Me.Txb_nCritTextChanged
-        AddHandler Me.txb_nCrit.KeyPress, AddressOf Me.Txtxb_3_KeyPress
+        AddHandler Me.txb_nCrit.KeyPress, AddressOf Me.Txb_XfoilSetting_KeyPress
         '
         'lbl_24
         '

@@ -407,7 +407,7 @@ Partial Friend Class Form05_FoilGeo
 
     Private Sub MixFoils()
         Try
-            Dim NoMod1, NoMod2 As String
+            Dim FoilFile1, FoilFile2 As String
 
             'load foils
             Dim loadFileDialog As New System.Windows.Forms.OpenFileDialog
@@ -416,16 +416,16 @@ Partial Friend Class Form05_FoilGeo
             loadFileDialog.RestoreDirectory = True
             loadFileDialog.FileName = ""
             loadFileDialog.ShowDialog()
-            NoMod1 = loadFileDialog.FileName
+            FoilFile1 = loadFileDialog.FileName
 
             ' A cancelled dialog leaves FileName empty, which ends the blend.
-            If NoMod1 = Nothing Or Not System.IO.File.Exists(NoMod1) Then Exit Sub
+            If FoilFile1 = Nothing Or Not System.IO.File.Exists(FoilFile1) Then Exit Sub
 
             loadFileDialog.FileName = ""
             loadFileDialog.ShowDialog()
-            NoMod2 = loadFileDialog.FileName
+            FoilFile2 = loadFileDialog.FileName
 
-            If NoMod2 = Nothing Or Not System.IO.File.Exists(NoMod2) Then Exit Sub
+            If FoilFile2 = Nothing Or Not System.IO.File.Exists(FoilFile2) Then Exit Sub
 
             Dim CamberVariation As Integer
             Dim ThickVariation As Integer
@@ -441,8 +441,8 @@ Partial Friend Class Form05_FoilGeo
             Dim foil1 As New MyFoil
             Dim foil2 As New MyFoil
             ' The extension is stripped because MyFoil.LoadFoil is given names without one.
-            foil1.LoadFoil(NoMod1.Substring(0, NoMod1.LastIndexOf(".")))
-            foil2.LoadFoil(NoMod2.Substring(0, NoMod2.LastIndexOf(".")))
+            foil1.LoadFoil(FoilFile1.Substring(0, FoilFile1.LastIndexOf(".")))
+            foil2.LoadFoil(FoilFile2.Substring(0, FoilFile2.LastIndexOf(".")))
 
             ' At least 30 points are required in each file before both sides are resampled.
             If foil1.nbPts < 30 Or foil2.nbPts < 30 Then
@@ -450,7 +450,7 @@ Partial Friend Class Form05_FoilGeo
                 Exit Sub
             End If
 
-            Dim FoilBezier As New CubicSplineCurve
+            Dim CubicSpline As New CubicSplineCurve
 
             Dim i As Integer
             Dim j As Integer
@@ -496,8 +496,8 @@ Partial Friend Class Form05_FoilGeo
             ReDim Preserve yValuesUp1(i)
             ReDim Preserve yValuesDn1(j - 1)
 
-            FoilBezier.InterpolXY(False, xValuesUp1, yValuesUp1, ptXup1, ptYup1)
-            FoilBezier.InterpolXY(False, xValuesDn1, yValuesDn1, ptXdn1, ptYdn1)
+            CubicSpline.InterpolXY(False, xValuesUp1, yValuesUp1, ptXup1, ptYup1)
+            CubicSpline.InterpolXY(False, xValuesDn1, yValuesDn1, ptXdn1, ptYdn1)
 
             For i = 0 To foil2.nbPts
                 xValuesUp2(i) = foil2.Pts(i).X
@@ -514,8 +514,8 @@ Partial Friend Class Form05_FoilGeo
             ReDim Preserve yValuesUp2(i)
             ReDim Preserve yValuesDn2(j - 1)
 
-            FoilBezier.InterpolXY(False, xValuesUp2, yValuesUp2, ptXup2, ptYup2)
-            FoilBezier.InterpolXY(False, xValuesDn2, yValuesDn2, ptXdn2, ptYdn2)
+            CubicSpline.InterpolXY(False, xValuesUp2, yValuesUp2, ptXup2, ptYup2)
+            CubicSpline.InterpolXY(False, xValuesDn2, yValuesDn2, ptXdn2, ptYdn2)
 
             ' Each side has BEZIER_pts + 1 points and they share index BEZIER_pts, so 2 *
             ' BEZIER_pts + 1 entries hold 161 points for 80.
@@ -534,11 +534,11 @@ Partial Friend Class Form05_FoilGeo
                 foil(1).Pts(BEZIER_pts + k).Y = ptYdn1(BEZIER_pts - k) * ThickVariation / 100 + ptYdn2(BEZIER_pts - k) * (1 - ThickVariation / 100)
             Next k
 
-            NoMod1 = System.IO.Path.GetFileNameWithoutExtension(NoMod1)
-            NoMod2 = System.IO.Path.GetFileNameWithoutExtension(NoMod2)
+            FoilFile1 = System.IO.Path.GetFileNameWithoutExtension(FoilFile1)
+            FoilFile2 = System.IO.Path.GetFileNameWithoutExtension(FoilFile2)
 
             ' The name records both weights, e.g. A-U70-L40_B-U30-L60.
-            foil(1).Name = NoMod1 & "-U" & CamberVariation & "-L" & ThickVariation & "_" & NoMod2 & "-U" & 100 - CamberVariation & "-L" & 100 - ThickVariation
+            foil(1).Name = FoilFile1 & "-U" & CamberVariation & "-L" & ThickVariation & "_" & FoilFile2 & "-U" & 100 - CamberVariation & "-L" & 100 - ThickVariation
             foil(1).nbPts = 2 * BEZIER_pts
 
             foil(1).ExtractDimensions()

@@ -538,19 +538,19 @@ Partial Friend Class Form05_FoilGeo
                     ' ReDim Preserve makes parts(1) exist even when only one value was typed.
                     Dim parts() As String = t.Split(New String() {"   "}, StringSplitOptions.RemoveEmptyEntries)
                     ReDim Preserve parts(1)
-                    Dim s As Single = Val(parts(0))
-                    Dim c As Single = Val(parts(1))
+                    Dim x As Single = Val(parts(0))
+                    Dim y As Single = Val(parts(1))
                     CurPointIndex = ind - 1
                     ' Out-of-range input is dropped without any change: X must lie in 0..1 and |Y|
                     ' must be under 0.2.
-                    If s >= 0 And s <= 1 And Math.Abs(c) < 0.2 Then
-                        foil(1).Pts(CurPointIndex).X = s
-                        foil(1).Pts(CurPointIndex).Y = c
+                    If x >= 0 And x <= 1 And Math.Abs(y) < 0.2 Then
+                        foil(1).Pts(CurPointIndex).X = x
+                        foil(1).Pts(CurPointIndex).Y = y
                         foil(1).Pts(CurPointIndex).m = True
-                        ltb_FoilPoints.Items.Item(ind) = FormatCoord(s) & "   " & FormatCoord(c)
+                        ltb_FoilPoints.Items.Item(ind) = FormatCoord(x) & "   " & FormatCoord(y)
                         With cht_Foil.Series("Current foil").Points.Item(CurPointIndex)
-                            .XValue = s
-                            .YValues(0) = c
+                            .XValue = x
+                            .YValues(0) = y
                             .MarkerSize = 8
                             .Color = Color.Green
                         End With
@@ -609,13 +609,13 @@ Partial Friend Class Form05_FoilGeo
             Dim x2 As Single = cht_Foil.Series("Current foil").Points(ind).XValue
             Dim y2 As Single = cht_Foil.Series("Current foil").Points(ind).YValues(0)
             Dim x As Single = (x1 + x2) / 2
-            Dim z As Single = (y1 + y2) / 2
-            InsertAt(foil(1).Pts, ind, New Point2Ddbl(FormatCoord(x), FormatCoord(z), True))
+            Dim y As Single = (y1 + y2) / 2
+            InsertAt(foil(1).Pts, ind, New Point2Ddbl(FormatCoord(x), FormatCoord(y), True))
             foil(1).nbPts += 1
             ' List entries are shifted by one because of the name row, so the list uses ind + 1
             ' while Pts and the chart use ind.
-            ltb_FoilPoints.Items.Insert(ind + 1, FormatCoord(x) & "   " & FormatCoord(z))
-            Dim newPoint As New DataVisualization.Charting.DataPoint(x, z)
+            ltb_FoilPoints.Items.Insert(ind + 1, FormatCoord(x) & "   " & FormatCoord(y))
+            Dim newPoint As New DataVisualization.Charting.DataPoint(x, y)
             With newPoint
                 .MarkerSize = 8
                 .Color = Color.Green

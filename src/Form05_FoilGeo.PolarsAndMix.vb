@@ -275,7 +275,7 @@ Partial Friend Class Form05_FoilGeo
             R1 = 50 - trb_MixFoils_1.Value
             R2 = 50 - trb_MixFoils_2.Value
 
-            Dim HermiteSpline As New Interpol.CubicSplineCurve
+            Dim CubicSpline As New Interpol.CubicSplineCurve
 
             Dim UpX1(BEZIER_pts), UpY1(BEZIER_pts) As Double
             Dim LoX1(BEZIER_pts), LoY1(BEZIER_pts) As Double
@@ -306,8 +306,8 @@ Partial Friend Class Form05_FoilGeo
             ReDim Preserve ptUpFoil1X(Idx1), ptLoFoil1X(j - 1), ptUpFoil1Y(Idx1), ptLoFoil1Y(j - 1)
 
             'Increase points number to perform next mix
-            HermiteSpline.InterpolXY(False, ptUpFoil1X, ptUpFoil1Y, UpX1, UpY1)
-            HermiteSpline.InterpolXY(False, ptLoFoil1X, ptLoFoil1Y, LoX1, LoY1)
+            CubicSpline.InterpolXY(False, ptUpFoil1X, ptUpFoil1Y, UpX1, UpY1)
+            CubicSpline.InterpolXY(False, ptLoFoil1X, ptLoFoil1Y, LoX1, LoY1)
 
             'Extract right aifoil points from second selig file storage 
             For i = 0 To MixFoil2.nbPts
@@ -329,8 +329,8 @@ Partial Friend Class Form05_FoilGeo
             ReDim Preserve ptUpFoil2X(Idx2), ptLoFoil2X(j - 1), ptUpFoil2Y(Idx2), ptLoFoil2Y(j - 1)
 
             'Increase points number to perform next mix
-            HermiteSpline.InterpolXY(False, ptUpFoil2X, ptUpFoil2Y, UpX2, UpY2)
-            HermiteSpline.InterpolXY(False, ptLoFoil2X, ptLoFoil2Y, LoX2, LoY2)
+            CubicSpline.InterpolXY(False, ptUpFoil2X, ptUpFoil2Y, UpX2, UpY2)
+            CubicSpline.InterpolXY(False, ptLoFoil2X, ptLoFoil2Y, LoX2, LoY2)
 
             ' There are 161 slots: upper surface 0 to 80, lower surface 80 to 160. Slot 80 is
             ' written by both loops, and the lower value wins.

@@ -448,7 +448,7 @@ Partial Class Form05_FoilGeo
         KeepPointSelected = False
     End Sub
 
-    Private Sub Txtxb_1_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub Txb_FoilDimension_KeyPress(sender As Object, e As KeyPressEventArgs)
         ' Enter applies changes. Otherwise only digits, '.', and backspace (ChrW(8)) are accepted,
         ' so a minus sign or a comma cannot be typed.
         If e.KeyChar = ChrW(Keys.Enter) Then
@@ -458,7 +458,7 @@ Partial Class Form05_FoilGeo
         End If
     End Sub
 
-    Private Sub Txtxb_2_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub Txb_FoilNbPts_KeyPress(sender As Object, e As KeyPressEventArgs)
         If e.KeyChar = ChrW(Keys.Enter) Then
             ApplyChanges()
         ElseIf Not IsNumeric(e.KeyChar) And Not e.KeyChar = ChrW(8) Then
@@ -466,7 +466,7 @@ Partial Class Form05_FoilGeo
         End If
     End Sub
 
-    Private Sub Txtxb_3_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub Txb_XfoilSetting_KeyPress(sender As Object, e As KeyPressEventArgs)
         ' There is no Enter shortcut here. Only digits and backspace are accepted.
         If Not IsNumeric(e.KeyChar) And Not e.KeyChar = ChrW(8) Then
             e.Handled = True

@@ -6,41 +6,41 @@ Partial Public Class Form10_PlaneAnalysis
         ' Tag or an out-of-range LangIndex does not stop the others.
         On Error Resume Next
 
-        Dim Min_Max As Integer
-        Dim Min_ShowNumber As Integer
+        Dim SpeedAxisMax As Integer
+        Dim SpeedAxisInterval As Integer
 
         ' If SpeedUnit matches none of Unit(0) to Unit(2), both values stay 0 and every speed axis
         ' gets Maximum 0 and Interval 0.
         If init.SpeedUnit = Speed.Unit(0) Then
-            Min_Max = 50
-            Min_ShowNumber = 10
+            SpeedAxisMax = 50
+            SpeedAxisInterval = 10
         End If
         If init.SpeedUnit = Speed.Unit(1) Then
-            Min_Max = 150
-            Min_ShowNumber = 30
+            SpeedAxisMax = 150
+            SpeedAxisInterval = 30
         End If
         If init.SpeedUnit = Speed.Unit(2) Then
-            Min_Max = 100
-            Min_ShowNumber = 25
+            SpeedAxisMax = 100
+            SpeedAxisInterval = 25
         End If
 
         '设置图标坐标上限
-        cht_PlaneLift_ClSpeed.ChartAreas(0).AxisX.Maximum = Min_Max
-        cht_PlaneLift_DragRV.ChartAreas(0).AxisX.Maximum = Min_Max
-        cht_PlaneLift_ClCdV.ChartAreas(0).AxisX.Maximum = Min_Max
-        cht_PlaneLift_PwV.ChartAreas(0).AxisX.Maximum = Min_Max
+        cht_PlaneLift_ClSpeed.ChartAreas(0).AxisX.Maximum = SpeedAxisMax
+        cht_PlaneLift_DragRV.ChartAreas(0).AxisX.Maximum = SpeedAxisMax
+        cht_PlaneLift_ClCdV.ChartAreas(0).AxisX.Maximum = SpeedAxisMax
+        cht_PlaneLift_PwV.ChartAreas(0).AxisX.Maximum = SpeedAxisMax
 
 
         ' Example: 150 with step 30 gives five label steps; 100 with step 25 gives four.
-        cht_Motor_PwV.ChartAreas(0).AxisX.Maximum = Min_Max
-        cht_Motor_PwV.ChartAreas(0).AxisX.Interval = Min_ShowNumber
-        cht_Motor_RPMV.ChartAreas(0).AxisX.Maximum = Min_Max
-        cht_Motor_RPMV.ChartAreas(0).AxisX.Interval = Min_ShowNumber
-        cht_Climb_Speed.ChartAreas(0).AxisX.Maximum = Min_Max
-        cht_Climb_Speed.ChartAreas(0).AxisX.Interval = Min_ShowNumber
+        cht_Motor_PwV.ChartAreas(0).AxisX.Maximum = SpeedAxisMax
+        cht_Motor_PwV.ChartAreas(0).AxisX.Interval = SpeedAxisInterval
+        cht_Motor_RPMV.ChartAreas(0).AxisX.Maximum = SpeedAxisMax
+        cht_Motor_RPMV.ChartAreas(0).AxisX.Interval = SpeedAxisInterval
+        cht_Climb_Speed.ChartAreas(0).AxisX.Maximum = SpeedAxisMax
+        cht_Climb_Speed.ChartAreas(0).AxisX.Interval = SpeedAxisInterval
 
-        cht_Climb_RPMV.ChartAreas(0).AxisX.Maximum = Min_Max
-        cht_Climb_RPMV.ChartAreas(0).AxisX.Interval = Min_ShowNumber
+        cht_Climb_RPMV.ChartAreas(0).AxisX.Maximum = SpeedAxisMax
+        cht_Climb_RPMV.ChartAreas(0).AxisX.Interval = SpeedAxisInterval
 
         ' Tag is typed Object, so this is a late-bound call made after the new maxima are set.
         cht_PlaneLift_ClSpeed.Tag.UpdateAxisBaseData()

@@ -475,7 +475,7 @@ Partial Public Class Form10_PlaneAnalysis
 
     Private Sub SolveClimb()
 
-        Dim FinalAngle, MotorSpeed, MethV, Pin, Fx As Single
+        Dim FinalAngle, MotorSpeed, PlaneDrag, ThrustNeeded, Fx As Single
         Dim L_Qty As Integer = 0
         Dim Nx As Integer
 
@@ -521,13 +521,13 @@ Partial Public Class Form10_PlaneAnalysis
         Planes(1).Motors(1).CalcEta()
         ' This is the reference current at zero airspeed. It is used as the divisor when scaling
         ' the current of each accepted point.
-        Dim Ir As Single = Planes(1).Propellers(1).Pin / Planes(1).Motors(1).Efficiency / Planes(1).Motors(1).Voltage
+        Dim InitialCurrent As Single = Planes(1).Propellers(1).Pin / Planes(1).Motors(1).Efficiency / Planes(1).Motors(1).Voltage
 
         Dim Tx As Single
         Dim Vx00 As Single = 0.9 * Planes(1).Propellers(1).ReducedStaticSpeed  '0.9 pour que ça converge toujours
         Dim VxT As Single
         Dim VzT As Single
-        Dim Mrpm As Single = 0
+        Dim VzStart As Single = 0
         Dim JJ As Integer = 0
         Dim top2 As Boolean = False
 
@@ -543,10 +543,10 @@ Partial Public Class Form10_PlaneAnalysis
 
             For ja As Integer = 0 To Na
 
-                ' Vz is swept over a 10 m/s window starting at Mrpm. After a solution above 5 m/s,
-                ' the next row starts 5 m/s below it, so a solution at 7 m/s makes the next row
-                ' scan 2 to 12.
-                VzT = Mrpm + 10 * ja / Na
+                ' Vz is swept over a 10 m/s window starting at VzStart. After a solution above 5
+                ' m/s, the next row starts 5 m/s below it, so a solution at 7 m/s makes the next
+                ' row scan 2 to 12.
+                VzT = VzStart + 10 * ja / Na
                 MotorSpeed = (VxT ^ 2 + VzT ^ 2) ^ 0.5
                 FinalAngle = Math.Atan(VzT / VxT) * 180 / Math.PI
                 ' This is the weight component perpendicular to the flight path, mass × 9.81 × cos
@@ -556,10 +556,10 @@ Partial Public Class Form10_PlaneAnalysis
                 Try
                     Planes(1).CalcPlanePerfs("Climb", MotorSpeed, Fx, 0)
                     Planes(1).Propellers(1).CalcPerf(N0, N1, MotorSpeed, Planes(1).PerfsSettings.Rho)
-                    MethV = Planes(1).PerfsDatas3_(0).D_L
+                    PlaneDrag = Planes(1).ClimbSearchDatas(0).D_L
                     ' This is the force the thrust has to match: drag plus the weight component
                     ' along the path (mass × 9.81 × sin γ).
-                    Pin = Planes(1).PerfsDatas3_(0).D_L + Planes(1).PerfsSettings.Weight * 9.81 * Math.Sin(FinalAngle * Math.PI / 180)
+                    ThrustNeeded = Planes(1).ClimbSearchDatas(0).D_L + Planes(1).PerfsSettings.Weight * 9.81 * Math.Sin(FinalAngle * Math.PI / 180)
                     ' Total thrust is the thrust of one propeller times the motor count.
                     Tx = Planes(1).Propellers(1).Thrust * Planes(1).Motors(1).Qty
                 Catch
@@ -567,21 +567,21 @@ Partial Public Class Form10_PlaneAnalysis
                     StopCalc = True
                 End Try
 
-                If MethV > 0 Then
+                If PlaneDrag > 0 Then
                     ' A point is accepted when the mismatch between available and required thrust
                     ' is below 5/Na of the required thrust. For example, Na = 50 allows 10 % and
                     ' Na = 100 allows 5 %.
-                    If Math.Abs((Tx - Pin) / Pin) < 5 / Na Then
+                    If Math.Abs((Tx - ThrustNeeded) / ThrustNeeded) < 5 / Na Then
 
-                        Dim I As Single = Planes(1).Propellers(1).Pin / Planes(1).Motors(1).Efficiency / Planes(1).Motors(1).Voltage
-                        ' The current is scaled from the zero-speed reference Ir and by the cube
-                        ' of the throttle fraction. At 50 % throttle the factor is 0.125.
-                        Dim I_ As Single = Planes(1).Motors(1).Current * I / Ir * (Planes(1).Motors(1).Throttle / 100) ^ 3
+                        Dim PropCurrent As Single = Planes(1).Propellers(1).Pin / Planes(1).Motors(1).Efficiency / Planes(1).Motors(1).Voltage
+                        ' The current is scaled from the zero-speed reference InitialCurrent and by
+                        ' the cube of the throttle fraction. At 50 % throttle the factor is 0.125.
+                        Dim current As Single = Planes(1).Motors(1).Current * PropCurrent / InitialCurrent * (Planes(1).Motors(1).Throttle / 100) ^ 3
 
                         ' The array grows by one slot per accepted point, and L_Qty counts the
                         ' points written in this run.
                         ReDim Preserve Planes(1).PerfsDatas3(L_Qty)
-                        Planes(1).PerfsDatas3(L_Qty) = Planes(1).PerfsDatas3_(0)
+                        Planes(1).PerfsDatas3(L_Qty) = Planes(1).ClimbSearchDatas(0)
                         Planes(1).PerfsDatas3(L_Qty).MotorProp.Vx = VxT
                         Planes(1).PerfsDatas3(L_Qty).MotorProp.Vz = VzT
                         Planes(1).PerfsDatas3(L_Qty).MotorProp.Ga = FinalAngle
@@ -591,7 +591,7 @@ Partial Public Class Form10_PlaneAnalysis
                         ' The propeller diameter in inches is converted to metres, then multiplied
                         ' by π × rpm / 60. A 10-inch propeller at 9000 rpm gives about 119.7 m/s.
                         Planes(1).PerfsDatas3(L_Qty).MotorProp.S = Planes(1).Propellers(1).Diameter * 0.0254 * Math.PI * Planes(1).Propellers(1).Rpm / 60
-                        Planes(1).PerfsDatas3(L_Qty).MotorProp.I = I_
+                        Planes(1).PerfsDatas3(L_Qty).MotorProp.I = current
 
                         With Planes(1).PerfsDatas3(L_Qty).MotorProp
                             ' Only the plotted X values are scaled by SpeedCoeff. The stored Vx is
@@ -609,7 +609,7 @@ Partial Public Class Form10_PlaneAnalysis
 
                         L_Qty += 1
                         If VzT > 2 Then top2 = True
-                        If VzT > 5 Then Mrpm = VzT - 5 Else Mrpm = 0
+                        If VzT > 5 Then VzStart = VzT - 5 Else VzStart = 0
                         ' Only the first matching Vz in a row is kept, so each Vx contributes at
                         ' most one point.
                         Exit For
@@ -617,7 +617,7 @@ Partial Public Class Form10_PlaneAnalysis
                     End If
                 End If
                 ' Once drag alone exceeds the thrust available, no higher Vz in this row is tried.
-                If MethV > Tx Then Exit For
+                If PlaneDrag > Tx Then Exit For
 
                 ' DoEvents lets Escape reach ProcessCmdKey during the sweep. Other events can also
                 ' run here, which is why SkipChange is held.
