@@ -733,49 +733,41 @@ Partial Public Module ChartZoomPan
     ''' already hold the new range, so this runs after SetZoomAxisScale.
     ''' </summary>
     Private Sub ZoomBackImage(chart As DataVisualization.Charting.Chart, startX As Integer, startY As Integer)
-        Dim imgScaleX_ As Single = chart.Tag.backImgPosX
-        Dim imgScaleY_ As Single = chart.Tag.backImgPosY
-        Dim imgPosX_ As Single, imgPosY_ As Single
+        Dim imgPosX As Single = chart.Tag.backImgPosX
+        Dim imgPosY As Single = chart.Tag.backImgPosY
+        Dim imgScaleX As Single, imgScaleY As Single
 
         'get x-scale change
-        Dim axX_ As DataVisualization.Charting.Axis = chart.ChartAreas(0).AxisX
-        imgPosX_ = CSng((chart.Tag.xBaseMax - chart.Tag.xBaseMin) / _
-                        (axX_.Maximum - axX_.Minimum))
+        Dim axX As DataVisualization.Charting.Axis = chart.ChartAreas(0).AxisX
+        imgScaleX = CSng((chart.Tag.xBaseMax - chart.Tag.xBaseMin) / _
+                        (axX.Maximum - axX.Minimum))
         ' The new offset is the old offset divided by the new scale, plus the pixel distance from
         ' the axis minimum to the clipped rectangle's left edge.
-        imgScaleX_ = CSng(imgScaleX_ / imgPosX_ + startX - axX_.ValueToPixelPosition(axX_.Minimum))
+        imgPosX = CSng(imgPosX / imgScaleX + startX - axX.ValueToPixelPosition(axX.Minimum))
 
-        axX_ = Nothing
         'get y-scale change
-        Dim axY_ As DataVisualization.Charting.Axis = chart.ChartAreas(0).AxisY
-        imgPosY_ = CSng((chart.Tag.yBaseMax - chart.Tag.yBaseMin) / _
-                        (axY_.Maximum - axY_.Minimum))
-        imgScaleY_ = CSng(imgScaleY_ / imgPosY_ + startY - axY_.ValueToPixelPosition(axY_.Maximum))
-        axY_ = Nothing
+        Dim axY As DataVisualization.Charting.Axis = chart.ChartAreas(0).AxisY
+        imgScaleY = CSng((chart.Tag.yBaseMax - chart.Tag.yBaseMin) / _
+                        (axY.Maximum - axY.Minimum))
+        imgPosY = CSng(imgPosY / imgScaleY + startY - axY.ValueToPixelPosition(axY.Maximum))
 
-        chart.Tag.backImgScaleX = imgPosX_
-        chart.Tag.backImgScaleY = imgPosY_
-        chart.Tag.backImgPosX = imgScaleX_
-        chart.Tag.backImgPosY = imgScaleY_
+        chart.Tag.backImgScaleX = imgScaleX
+        chart.Tag.backImgScaleY = imgScaleY
+        chart.Tag.backImgPosX = imgPosX
+        chart.Tag.backImgPosY = imgPosY
 
         SetChartImage(chart)
     End Sub
 
     Private Sub PanBackImage(chart As DataVisualization.Charting.Chart, imgDecX As Integer, imgDecY As Integer)
 
-        Dim imgPosX_ As Double = chart.Tag.backImgScaleX
-        Dim imgPosY_ As Double = chart.Tag.backImgScaleY
+        Dim imgScaleX As Double = chart.Tag.backImgScaleX
+        Dim imgScaleY As Double = chart.Tag.backImgScaleY
 
-        'get x-scale change
-        Dim axX_ As DataVisualization.Charting.Axis = chart.ChartAreas(0).AxisX
         ' Screen pixels become image pixels by dividing by the current scale. With scale 2, a
         ' 10-pixel drag moves the offset by 5. CInt rounds the result to whole pixels.
-        imgDecX = CInt(imgDecX / imgPosX_ + chart.Tag.backImgPosX)
-        axX_ = Nothing
-        'get y-scale change
-        Dim axY_ As DataVisualization.Charting.Axis = chart.ChartAreas(0).AxisY
-        imgDecY = CInt(imgDecY / imgPosY_ + chart.Tag.backImgPosY)
-        axY_ = Nothing
+        imgDecX = CInt(imgDecX / imgScaleX + chart.Tag.backImgPosX)
+        imgDecY = CInt(imgDecY / imgScaleY + chart.Tag.backImgPosY)
 
         chart.Tag.backImgPosX = imgDecX
         chart.Tag.backImgPosY = imgDecY
@@ -790,10 +782,10 @@ Partial Public Module ChartZoomPan
     ''' </summary>
     Private Sub SetChartImage(chart As DataVisualization.Charting.Chart)
 
-        Dim imgScaleX_ As Single = chart.Tag.backImgScaleX
-        Dim imgScaleY_ As Single = chart.Tag.backImgScaleY
-        Dim imgPosX_ As Single = chart.Tag.backImgPosX
-        Dim imgPosY_ As Single = chart.Tag.backImgPosY
+        Dim imgScaleX As Single = chart.Tag.backImgScaleX
+        Dim imgScaleY As Single = chart.Tag.backImgScaleY
+        Dim imgPosX As Single = chart.Tag.backImgPosX
+        Dim imgPosY As Single = chart.Tag.backImgPosY
 
         Dim cht_img As Bitmap = CType(chart.Tag.backImg, Bitmap)
 
@@ -801,8 +793,8 @@ Partial Public Module ChartZoomPan
         newImage.SetResolution(cht_img.HorizontalResolution, cht_img.VerticalResolution)
 
         Using g As Graphics = Graphics.FromImage(newImage)
-            g.ScaleTransform(imgScaleX_, imgScaleY_)
-            g.TranslateTransform(-imgPosX_, -imgPosY_)
+            g.ScaleTransform(imgScaleX, imgScaleY)
+            g.TranslateTransform(-imgPosX, -imgPosY)
             g.DrawImage(cht_img, New PointF(0, 0))
         End Using
 
@@ -1092,33 +1084,27 @@ Partial Public Module ChartZoomPan
     ''' Minor grid lines are one fifth of a major interval.
     ''' </summary>
     Public Sub SetAxisFormats(ByVal chart As DataVisualization.Charting.Chart)
-        Dim axX_ As DataVisualization.Charting.Axis = chart.ChartAreas(0).AxisX
-        With axX_
+        With chart.ChartAreas(0).AxisX
             If .Interval = 0 Then .Interval = (.Maximum - .Minimum) / 5
             .LabelStyle.Format = LabelStyleFormat(.Interval, .Minimum, .Maximum)
             .IntervalOffset = -.Maximum Mod .Interval
             .MinorGrid.Interval = .Interval / 5
             .MinorGrid.IntervalOffset = -.Maximum Mod .MinorGrid.Interval
         End With
-        axX_ = Nothing
-        Dim axY_ As DataVisualization.Charting.Axis = chart.ChartAreas(0).AxisY
-        With axY_
+        With chart.ChartAreas(0).AxisY
             If .Interval = 0 Then .Interval = (.Maximum - .Minimum) / 5
             .LabelStyle.Format = LabelStyleFormat(.Interval, .Minimum, .Maximum)
             .IntervalOffset = -.Maximum Mod .Interval
             .MinorGrid.Interval = .Interval / 5
             .MinorGrid.IntervalOffset = -.Maximum Mod .MinorGrid.Interval
         End With
-        axY_ = Nothing
-        Dim axY2_ As DataVisualization.Charting.Axis = chart.ChartAreas(0).AxisY2
-        With axY2_
+        With chart.ChartAreas(0).AxisY2
             If .Interval = 0 Then .Interval = (.Maximum - .Minimum) / 5
             .LabelStyle.Format = LabelStyleFormat(.Interval, .Minimum, .Maximum)
             .IntervalOffset = -.Maximum Mod .Interval
             .MinorGrid.Interval = .Interval / 5
             .MinorGrid.IntervalOffset = -.Maximum Mod .MinorGrid.Interval
         End With
-        axY2_ = Nothing
         Application.DoEvents()
     End Sub
 
