@@ -518,10 +518,9 @@ Partial Public Module AeroPlaneModule
         End Sub
 
         Function Clone() As MyFoil
-            Dim tmp As New MyFoil
             ' MemberwiseClone copies every field. Name and Pts are then replaced so the clone has
             ' its own string and its own array.
-            tmp = CType(Me.MemberwiseClone(), MyFoil)
+            Dim tmp As MyFoil = CType(Me.MemberwiseClone(), MyFoil)
             tmp.Name = New String(Me.Name)
             tmp.nbPts = Me.nbPts
             tmp.Pts = CType(Me.Pts.Clone, Point2Ddbl())

@@ -420,8 +420,6 @@ Partial Public Module AeroPlaneModule
         ''' </summary>
         Public Shared Function Load() As MyFoilPolar
 
-            Dim MyFoilPolar_ As New MyFoilPolar
-
             Dim DialogOpen As New OpenFileDialog
 
             DialogOpen.InitialDirectory = DirMyPolars
@@ -433,9 +431,8 @@ Partial Public Module AeroPlaneModule
                 Try
                     Dim Serializer As New XmlSerializer(GetType(MyFoilPolar))
                     Using Reader As XmlReader = XmlReader.Create(DialogOpen.FileName)
-                        MyFoilPolar_ = Serializer.Deserialize(Reader)
+                        Return Serializer.Deserialize(Reader)
                     End Using
-                    Return MyFoilPolar_
                 Catch
                     MsgBox(txt_FileReadError(Common.LangIndex))
                 End Try
@@ -499,8 +496,6 @@ Partial Public Module AeroPlaneModule
         End Sub
         Public Shared Function Load() As MyPolarComparison
 
-            Dim MyPolarComparison_ As New MyPolarComparison
-
             Dim DialogOpen As New OpenFileDialog
 
             DialogOpen.InitialDirectory = DirMyPolarsComps
@@ -512,9 +507,8 @@ Partial Public Module AeroPlaneModule
                 Try
                     Dim Serializer As New XmlSerializer(GetType(MyPolarComparison))
                     Using Reader As XmlReader = XmlReader.Create(DialogOpen.FileName)
-                        MyPolarComparison_ = Serializer.Deserialize(Reader)
+                        Return Serializer.Deserialize(Reader)
                     End Using
-                    Return MyPolarComparison_
                 Catch
                     MsgBox(txt_FileReadError(Common.LangIndex))
                 End Try

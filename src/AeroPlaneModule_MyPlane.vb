@@ -426,7 +426,7 @@ iAlpha_Suite:
                 ' dAlpha is not declared in this method. Setting it True makes the loop below take
                 ' the alpha-based branch.
                 dAlpha = True
-                Dim dColByRad As Object = dCldAlpha * Wings(1).Aa2(0)   'A / rad  ...coeff (8)
+                Dim dColByRad As Single = dCldAlpha * Wings(1).Aa2(0)   'A / rad  ...coeff (8)
 
                 For i As Integer = 0 To PerfsDatas.Length - 1
                     With PerfsDatas(i)
@@ -435,13 +435,13 @@ iAlpha_Suite:
 
                             ' The slope is -CmCG over the lift gained since that reference alpha.
                             ' A point at exactly ix1_D divides by zero.
-                            .dCmCG_D = CDbl(-.CmCG_D / (dColByRad * (.Alpha - ix1_D)))
-                            .dCmCG_L = CDbl(-.CmCG_L / (dColByRad * (.Alpha - ix2_D)))
-                            .dCmCG_N = CDbl(-.CmCG_N / (dColByRad * (.Alpha - ix3_D)))
+                            .dCmCG_D = -.CmCG_D / (dColByRad * (.Alpha - ix1_D))
+                            .dCmCG_L = -.CmCG_L / (dColByRad * (.Alpha - ix2_D))
+                            .dCmCG_N = -.CmCG_N / (dColByRad * (.Alpha - ix3_D))
 
                         Else
 
-                            .dCmCG_D = CDbl(-.CmCG_D / (.Cl_D - ix1_dC))
+                            .dCmCG_D = -.CmCG_D / (.Cl_D - ix1_dC)
                             .dCmCG_L = -.CmCG_L / (.Cl_L - ix2_dC)
                             .dCmCG_N = -.CmCG_N / (.Cl_N - ix3_dC)
                         End If
@@ -537,8 +537,7 @@ iAlpha_Suite:
 
         Public Sub ExportPlanePerfs(PerfsType As String)
 
-            Dim ExportPerfs As MyPlanePerfs = New MyPlanePerfs
-            ExportPerfs = BuildPlanePerfExport(PerfsType)
+            Dim ExportPerfs As MyPlanePerfs = BuildPlanePerfExport(PerfsType)
             ' When the export is Nothing, nothing is saved or disposed.
             If IsNothing(ExportPerfs) Then Exit Sub
             ExportPerfs.Save()
@@ -600,8 +599,6 @@ iAlpha_Suite:
                         writer.WriteLine(lineData)
 
                         'we create the line string for the second line here
-                        Dim sep1 As String = ";"
-
                         ' An unlisted PerfsType leaves one Nothing slot, so reading PerfsDatas(0)
                         ' throws and the Catch below reports a write error.
                         Dim pl1() As Object = {Name & ".xml", PerfsType,
@@ -613,12 +610,11 @@ iAlpha_Suite:
                         ' String.Join calls ToString on each value under the current culture, so a
                         ' decimal comma may appear; the ';' separator keeps it from splitting
                         ' fields.
-                        lineData = String.Join(sep1, pl1)
+                        lineData = String.Join(sep, pl1)
                         writer.WriteLine(lineData)
 
                         writer.WriteLine()
 
-                        Dim sep2 As String = ";"
                         pl = {"Alpha (°)", "Speed (m/s)",
                                 "Plane Cl_1.5D", "Plane Cl_L", "Plane Cl_N", "Plane Cd_L", "Plane Cd_N",
                                 "Plane CmCG_1.5D", "Plane CmCG_L", "Plane CmCG_N",
@@ -633,9 +629,7 @@ iAlpha_Suite:
                                 "Fuse Cd", "Fuse CmCG"
                                }
 
-                        lineData = String.Join(sep2, pl)
-
-                        Dim sep3 As String = ";"
+                        lineData = String.Join(sep, pl)
 
                         ' This header must match the row built below: 43 aero columns, then 8
                         ' climb columns, in the same order.
@@ -647,7 +641,7 @@ iAlpha_Suite:
                                "Climb prop thrust (N)", "Climb prop tip speed (ms/)",
                                "Climb prop current draw (A)"}
 
-                        lineData = String.Join(sep3, pl)
+                        lineData = String.Join(sep, pl)
                         writer.WriteLine(lineData)
 
                         For i As Integer = 0 To PerfsDatas.Length - 1
@@ -657,7 +651,6 @@ iAlpha_Suite:
 
                             'ecriture premiere partie
 
-                            Dim sep4 As String = ";"
                             pl1 = {Datas.Alpha, Datas.Speed,
                             Datas.Cl_D, Datas.Cl_L, Datas.Cl_N, Datas.Cd_L, Datas.Cd_N,
                                 Datas.CmCG_D, Datas.CmCG_L, Datas.CmCG_N,
@@ -673,11 +666,9 @@ iAlpha_Suite:
                             Datas.Wings(4).Cd_L, Datas.Wings(4).Cd_N,
                                 Datas.Fuselages(1).Cd, Datas.Fuselages(1).CmCG}
 
-                            lineData = String.Join(sep4, pl1)
+                            lineData = String.Join(sep, pl1)
 
                             'ecriture deuxieme partie
-                            Dim sep5 As String = ";"
-
                             pl1 = {lineData,
                                Datas.MotorProp.Vx,
                                Datas.MotorProp.Vz,
@@ -688,7 +679,7 @@ iAlpha_Suite:
                                Datas.MotorProp.S,
                                Datas.MotorProp.I}
 
-                            lineData = String.Join(sep5, pl1)
+                            lineData = String.Join(sep, pl1)
                             writer.WriteLine(lineData)
                             Datas = Nothing
 

@@ -16,7 +16,7 @@ Partial Public Module AeroPlaneModule
         ''' </summary>
         Public Shared Function Load() As MyPlane
 
-            Dim Result As New MyPlane
+            Dim Result As MyPlane
 
             Dim OFD As New OpenFileDialog
             OFD.InitialDirectory = DirMyPlanes
@@ -228,8 +228,7 @@ Partial Public Module AeroPlaneModule
             Dim eSurface As Single
             Dim ratioP As Single
 
-            ' These are Object, so the arithmetic below is resolved at run time.
-            Dim MinAoa, MaxAoa, Step_, Alpha0, CG, Vitesse, Rho As Object
+            Dim MinAoa, MaxAoa, Step_, Alpha0, CG, Vitesse, Rho As Single
             MinAoa = PerfsSettings.AlphaMin
             MaxAoa = PerfsSettings.AlphaMax
             Step_ = PerfsSettings.AlphaStep
@@ -260,7 +259,7 @@ Partial Public Module AeroPlaneModule
                 If TailVolume < 0 And Wing <> 3 Then
 
                     ' Calc Laitone equivalent alpha at canard rear location
-                    Alpha = CSng(Alpha0 - Wings(1).YRotations(0) + Wings(3).YRotations(0))
+                    Alpha = Alpha0 - Wings(1).YRotations(0) + Wings(3).YRotations(0)
                     meanAoaC = CSng(dCldAlpha * (Alpha - Wings(3).meanAlpha0) * Wings(3).Aa2(0))
                     eSurface = 9.118906! * epsilon3 * meanAoaC / Wings(3).Aa2(0)
                     ratioP = CSng(Wings(3).ENV_P / Wings(1).ENV_P)
@@ -268,15 +267,15 @@ Partial Public Module AeroPlaneModule
                 End If
 
                 ' The CG is passed relative to this wing's own Xpos.
-                Wings(Wing).CalcVLM(CDbl(Alpha0), CDbl(Vitesse), CDbl(CG - Wings(Wing).Xpos), eSurface, ratioP, Wing)
+                Wings(Wing).CalcVLM(Alpha0, Vitesse, CG - Wings(Wing).Xpos, eSurface, ratioP, Wing)
 
                 With tb(AoaI)
 
                     .Speed = Vitesse
-                    .Rho = CSng(Rho)
-                    .CG = CSng(CG)
+                    .Rho = Rho
+                    .CG = CG
 
-                    .Alpha = CSng(Alpha0)
+                    .Alpha = Alpha0
 
                     .Cl_L = Wings(Wing).meanCl_L
                     .Cl_N = Wings(Wing).meanCl_N

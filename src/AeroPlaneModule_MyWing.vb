@@ -398,7 +398,7 @@ Partial Module AeroPlaneModule
                 If Xrot(0) < FinCriteria And init.Kuchemann Then
 
                     Dim tt, sdpos As Integer
-                    Dim kinkSweep() As Object
+                    Dim kinkSweep() As Double
 
                     'Save LE Sweep on leading edge points
                     For i = 0 To EndPanel
@@ -795,12 +795,12 @@ Partial Module AeroPlaneModule
             CalcVLM(Alpha1, Speed, CGpos, Downwash1, SpanRatio, 0)
             ' The values are stored here because the next CalcVLM call overwrites meanCl_D,
             ' meanCl_L and meanCl_N.
-            Dim Cl1_D, Cl1_L, Cl1_N As Object
+            Dim Cl1_D, Cl1_L, Cl1_N As Double
             Cl1_D = meanCl_D
             Cl1_L = meanCl_L
             Cl1_N = meanCl_N
             CalcVLM(Alpha2, Speed, CGpos, Downwash2, SpanRatio, 0)
-            Dim Cl2_D, Cl2_L, Cl2_N As Object
+            Dim Cl2_D, Cl2_L, Cl2_N As Double
             Cl2_D = meanCl_D
             Cl2_L = meanCl_L
             Cl2_N = meanCl_N

@@ -112,9 +112,6 @@ Partial Public Module AeroPlaneModule
         Public Sub WriteDXF(ByVal DecX As Integer, ByVal DecY As Integer)
 
             Dim DxfString As New StringBuilder
-            ' This local hides the plane's FileName field, so saving a drawing never changes the
-            ' plane's own file name.
-            Dim FileName As String
 
             ' The whole drawing is built before the dialog opens, so cancelling discards it. Every
             ' part is offset by DecX and DecY.
@@ -131,10 +128,9 @@ Partial Public Module AeroPlaneModule
             SaveFich.Filter = "DXF Files (*.dxf)|*.dxf"
             SaveFich.FileName = Name & ".dxf"
             If SaveFich.ShowDialog() = Windows.Forms.DialogResult.Cancel Then Exit Sub
-            FileName = SaveFich.FileName
             ' This is outside any Try, so write errors reach the caller. An existing file is
             ' overwritten.
-            IO.File.WriteAllText(FileName, DxfString.ToString)
+            IO.File.WriteAllText(SaveFich.FileName, DxfString.ToString)
 
         End Sub
 
@@ -290,7 +286,7 @@ Partial Public Module AeroPlaneModule
 
         Public Shared Function Load() As MyPlanePerfs
 
-            Dim Perfs As New MyPlanePerfs
+            Dim Perfs As MyPlanePerfs
             Dim OpenFich As New System.Windows.Forms.OpenFileDialog
             Dim FileNameOnly As String
             Dim PlaneName As String

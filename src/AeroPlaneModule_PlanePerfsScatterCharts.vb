@@ -5,7 +5,7 @@ Partial Public Module AeroPlaneModule
     Partial Public Class MyPlanePerfsComparison
 
         Public Shared Function Load() As MyPlanePerfsComparison
-            Dim PlanePerfsComp As New MyPlanePerfsComparison
+            Dim PlanePerfsComp As MyPlanePerfsComparison
             Dim openFileDialog1 As New OpenFileDialog()
             openFileDialog1.InitialDirectory = DirMyPlanePerfsComps
             openFileDialog1.Filter = "Plane Perfs Comparison Files (*.xml)|*.xml"
@@ -100,8 +100,7 @@ Partial Public Module AeroPlaneModule
                 File = DirMyPlanePerfsCompsTemplate & "\" & File
             End If
             Try
-                ' This instance is replaced by the deserialized one.
-                Dim PlanePerfsCompTemplate As New MyPlanePerfsChartsTemplate
+                Dim PlanePerfsCompTemplate As MyPlanePerfsChartsTemplate
                 Dim Reader As New Xml.Serialization.XmlSerializer(GetType(MyPlanePerfsChartsTemplate))
                 Using xmlFile As Xml.XmlReader = Xml.XmlReader.Create(File)
                     PlanePerfsCompTemplate = Reader.Deserialize(xmlFile)

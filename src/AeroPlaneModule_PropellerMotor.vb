@@ -39,7 +39,6 @@ Partial Public Module AeroPlaneModule
 
             'Sections...
             If Height > 0 And Length > 0 Then
-                Dim O As Point = New Point(0, -Zpos)
                 Dim mx As Single
                 Dim r As Single
                 Select Case Shape

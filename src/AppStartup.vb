@@ -62,7 +62,7 @@ Module AppStartup
                 ' ICI ON COMPARE L'HEURE DE DEMARRAGE
                 ' Selon qu'on veux savoir si c'est le premier demarrage ou le dernier
                 ' utiliser < ou > pour l'algorithme de recherche
-                If If(AllProcesses(tmp).StartTime < CurrentProcess.StartTime, True, False) Then
+                If AllProcesses(tmp).StartTime < CurrentProcess.StartTime Then
                     Return True ' exit
                 End If
             Next
@@ -174,6 +174,6 @@ Module AppStartup
         Next
 
         ' Running the Program
-        Application.Run((New Form01_Main()))
+        Application.Run(New Form01_Main())
     End Sub
 End Module

@@ -183,39 +183,39 @@ Partial Public Module ChartZoomPan
     End Sub
 
     Private Sub menuItemOpening(sender As Object, e As ComponentModel.CancelEventArgs)
-        Dim mr_dd As ToolStripDropDown = CType(sender, ToolStripDropDown)
+        Dim dropDown As ToolStripDropDown = CType(sender, ToolStripDropDown)
         ' The drop-down's owner item sits on the context menu, whose SourceControl is the chart
         ' that was right-clicked.
-        Dim mr As ContextMenuStrip = CType(CType(mr_dd.OwnerItem.Owner, ContextMenuStrip), ContextMenuStrip)
-        If mr Is Nothing Or mr.SourceControl Is Nothing Then Exit Sub
-        Dim chart As DataVisualization.Charting.Chart = TryCast(mr.SourceControl, DataVisualization.Charting.Chart)
+        Dim menu As ContextMenuStrip = CType(dropDown.OwnerItem.Owner, ContextMenuStrip)
+        If menu Is Nothing Or menu.SourceControl Is Nothing Then Exit Sub
+        Dim chart As DataVisualization.Charting.Chart = TryCast(menu.SourceControl, DataVisualization.Charting.Chart)
 
         Dim splitStr() As String
 
         ' Each opening refreshes the boxes from the live axes, for example after a zoom or pan.
         ' Only fields that already hold a number are replaced. "Auto" stays "Auto". A box edited
         ' to fewer than three parts is padded, and its missing parts become "Auto".
-        splitStr = mr_dd.Items("5.1").Text.Split(separator, StringSplitOptions.RemoveEmptyEntries)
+        splitStr = dropDown.Items("5.1").Text.Split(separator, StringSplitOptions.RemoveEmptyEntries)
         ReDim Preserve splitStr(2)
         splitStr(0) = If(IsNumeric(splitStr(0)), RoundToSignificantDigits(CDbl(chart.ChartAreas(0).AxisX.Minimum), SignificantDigits), "Auto")
         splitStr(1) = If(IsNumeric(splitStr(1)), RoundToSignificantDigits(CDbl(chart.ChartAreas(0).AxisX.Maximum), SignificantDigits), "Auto")
         splitStr(2) = If(IsNumeric(splitStr(2)), RoundToSignificantDigits(CDbl(chart.ChartAreas(0).AxisX.Interval), SignificantDigits), "Auto")
-        mr_dd.Items.Item("5.1").Text = splitStr(0) & " ; " & splitStr(1) & " ; " & splitStr(2)
+        dropDown.Items.Item("5.1").Text = splitStr(0) & " ; " & splitStr(1) & " ; " & splitStr(2)
 
-        splitStr = mr_dd.Items("5.2").Text.Split(separator, StringSplitOptions.RemoveEmptyEntries)
+        splitStr = dropDown.Items("5.2").Text.Split(separator, StringSplitOptions.RemoveEmptyEntries)
         ReDim Preserve splitStr(2)
         splitStr(0) = If(IsNumeric(splitStr(0)), RoundToSignificantDigits(CDbl(chart.ChartAreas(0).AxisY.Minimum), SignificantDigits), "Auto")
         splitStr(1) = If(IsNumeric(splitStr(1)), RoundToSignificantDigits(CDbl(chart.ChartAreas(0).AxisY.Maximum), SignificantDigits), "Auto")
         splitStr(2) = If(IsNumeric(splitStr(2)), RoundToSignificantDigits(CDbl(chart.ChartAreas(0).AxisY.Interval), SignificantDigits), "Auto")
-        mr_dd.Items.Item("5.2").Text = splitStr(0) & " ; " & splitStr(1) & " ; " & splitStr(2)
+        dropDown.Items.Item("5.2").Text = splitStr(0) & " ; " & splitStr(1) & " ; " & splitStr(2)
 
         If chart.ChartAreas(0).AxisY2.Enabled Then
-            splitStr = mr_dd.Items("5.3").Text.Split(separator, StringSplitOptions.RemoveEmptyEntries)
+            splitStr = dropDown.Items("5.3").Text.Split(separator, StringSplitOptions.RemoveEmptyEntries)
             ReDim Preserve splitStr(2)
             splitStr(0) = If(IsNumeric(splitStr(0)), RoundToSignificantDigits(CDbl(chart.ChartAreas(0).AxisY2.Minimum), SignificantDigits), "Auto")
             splitStr(1) = If(IsNumeric(splitStr(1)), RoundToSignificantDigits(CDbl(chart.ChartAreas(0).AxisY2.Maximum), SignificantDigits), "Auto")
             splitStr(2) = If(IsNumeric(splitStr(2)), RoundToSignificantDigits(CDbl(chart.ChartAreas(0).AxisY2.Interval), SignificantDigits), "Auto")
-            mr_dd.Items.Item("5.3").Text = splitStr(0) & " ; " & splitStr(1) & " ; " & splitStr(2)
+            dropDown.Items.Item("5.3").Text = splitStr(0) & " ; " & splitStr(1) & " ; " & splitStr(2)
         End If
     End Sub
 
@@ -263,15 +263,15 @@ Partial Public Module ChartZoomPan
 
                 'chart context drop down menu item 5.x.4
             Case "5.4"
-                Dim mr_dd As ToolStripDropDown = CType(sender, ToolStripDropDown)
-                Dim mr As ContextMenuStrip = CType(CType(mr_dd.OwnerItem.Owner, ContextMenuStrip), ContextMenuStrip)
-                If mr Is Nothing Or mr.SourceControl Is Nothing Then Exit Sub
-                Dim chart As DataVisualization.Charting.Chart = TryCast(mr.SourceControl, DataVisualization.Charting.Chart)
+                Dim dropDown As ToolStripDropDown = CType(sender, ToolStripDropDown)
+                Dim menu As ContextMenuStrip = CType(dropDown.OwnerItem.Owner, ContextMenuStrip)
+                If menu Is Nothing Or menu.SourceControl Is Nothing Then Exit Sub
+                Dim chart As DataVisualization.Charting.Chart = TryCast(menu.SourceControl, DataVisualization.Charting.Chart)
 
                 Dim invalidInput As Boolean = False
                 Dim splitStr() As String
 
-                splitStr = mr_dd.Items("5.1").Text.Split(separator, StringSplitOptions.RemoveEmptyEntries)
+                splitStr = dropDown.Items("5.1").Text.Split(separator, StringSplitOptions.RemoveEmptyEntries)
                 ' Exactly three parts are required. With RemoveEmptyEntries, "1;;2" yields two
                 ' parts and is rejected.
                 If splitStr.Length - 1 = 2 Then
@@ -291,10 +291,10 @@ Partial Public Module ChartZoomPan
                     If NumberOfDecimalPlaces(CDbl(splitStr(0))) > DecimalLimit Then splitStr(0) = "Auto"
                     If NumberOfDecimalPlaces(CDbl(splitStr(1))) > DecimalLimit Then splitStr(1) = "Auto"
                     If NumberOfDecimalPlaces(CDbl(splitStr(2))) > DecimalLimit Then splitStr(2) = "Auto"
-                    mr_dd.Items.Item("5.1").Text = splitStr(0) & " ; " & splitStr(1) & " ; " & splitStr(2)
+                    dropDown.Items.Item("5.1").Text = splitStr(0) & " ; " & splitStr(1) & " ; " & splitStr(2)
                 End If
 
-                splitStr = mr_dd.Items("5.2").Text.Split(separator, StringSplitOptions.RemoveEmptyEntries)
+                splitStr = dropDown.Items("5.2").Text.Split(separator, StringSplitOptions.RemoveEmptyEntries)
                 If splitStr.Length - 1 = 2 Then
                     chart.ChartAreas(0).AxisY.Minimum = If(IsNumeric(splitStr(0)), Val(splitStr(0)), Double.NaN)
                     chart.ChartAreas(0).AxisY.Maximum = If(IsNumeric(splitStr(1)), Val(splitStr(1)), Double.NaN)
@@ -308,11 +308,11 @@ Partial Public Module ChartZoomPan
                     If NumberOfDecimalPlaces(CDbl(splitStr(0))) > DecimalLimit Then splitStr(0) = "Auto"
                     If NumberOfDecimalPlaces(CDbl(splitStr(1))) > DecimalLimit Then splitStr(1) = "Auto"
                     If NumberOfDecimalPlaces(CDbl(splitStr(2))) > DecimalLimit Then splitStr(2) = "Auto"
-                    mr_dd.Items.Item("5.2").Text = splitStr(0) & " ; " & splitStr(1) & " ; " & splitStr(2)
+                    dropDown.Items.Item("5.2").Text = splitStr(0) & " ; " & splitStr(1) & " ; " & splitStr(2)
                 End If
 
                 If chart.ChartAreas(0).AxisY2.Enabled Then
-                    splitStr = mr_dd.Items("5.3").Text.Split(separator, StringSplitOptions.RemoveEmptyEntries)
+                    splitStr = dropDown.Items("5.3").Text.Split(separator, StringSplitOptions.RemoveEmptyEntries)
                     If splitStr.Length - 1 = 2 Then
                         chart.ChartAreas(0).AxisY2.Minimum = If(IsNumeric(splitStr(0)), Val(splitStr(0)), Double.NaN)
                         chart.ChartAreas(0).AxisY2.Maximum = If(IsNumeric(splitStr(1)), Val(splitStr(1)), Double.NaN)
@@ -326,7 +326,7 @@ Partial Public Module ChartZoomPan
                         If NumberOfDecimalPlaces(CDbl(splitStr(0))) > DecimalLimit Then splitStr(0) = "Auto"
                         If NumberOfDecimalPlaces(CDbl(splitStr(1))) > DecimalLimit Then splitStr(1) = "Auto"
                         If NumberOfDecimalPlaces(CDbl(splitStr(2))) > DecimalLimit Then splitStr(2) = "Auto"
-                        mr_dd.Items.Item("5.3").Text = splitStr(0) & " ; " & splitStr(1) & " ; " & splitStr(2)
+                        dropDown.Items.Item("5.3").Text = splitStr(0) & " ; " & splitStr(1) & " ; " & splitStr(2)
                     End If
                 End If
 
@@ -388,12 +388,12 @@ Partial Public Module ChartZoomPan
     End Sub
 
     Private Sub EnterKeyPressed(sender As Object, e As System.Windows.Forms.KeyEventArgs)
-        Dim mr_dd As ToolStripTextBox = CType(sender, ToolStripTextBox)
+        Dim box As ToolStripTextBox = CType(sender, ToolStripTextBox)
         ' Mono leaves OwnerItem Nothing for an item of a drop-down: the drop-down's own OwnerItem
         ' is the same item, and is set.
-        Dim mr As ContextMenuStrip = CType(CType(CType(mr_dd.Owner, ToolStripDropDown).OwnerItem.Owner, ContextMenuStrip), ContextMenuStrip)
-        If mr Is Nothing Or mr.SourceControl Is Nothing Then Exit Sub
-        Dim chart As DataVisualization.Charting.Chart = TryCast(mr.SourceControl, DataVisualization.Charting.Chart)
+        Dim menu As ContextMenuStrip = CType(CType(box.Owner, ToolStripDropDown).OwnerItem.Owner, ContextMenuStrip)
+        If menu Is Nothing Or menu.SourceControl Is Nothing Then Exit Sub
+        Dim chart As DataVisualization.Charting.Chart = TryCast(menu.SourceControl, DataVisualization.Charting.Chart)
 
         ' KeyDown fires for every key, but only Enter applies the box. The box's Name selects
         ' which axis it sets.
@@ -435,7 +435,7 @@ Partial Public Module ChartZoomPan
                 If NumberOfDecimalPlaces(CDbl(splitStr(0))) > DecimalLimit Then splitStr(0) = "Auto"
                 If NumberOfDecimalPlaces(CDbl(splitStr(1))) > DecimalLimit Then splitStr(1) = "Auto"
                 If NumberOfDecimalPlaces(CDbl(splitStr(2))) > DecimalLimit Then splitStr(2) = "Auto"
-                mr_dd.Text = splitStr(0) & " ; " & splitStr(1) & " ; " & splitStr(2)
+                box.Text = splitStr(0) & " ; " & splitStr(1) & " ; " & splitStr(2)
                 MsgBox("Invalid input !")
             End If
             SetAxisFormats(chart)
@@ -531,7 +531,7 @@ Partial Public Module ChartZoomPan
             Dim mouseY As Double = AxY.PixelPositionToValue(e.Y)
 
             If HitTest_Result.ChartElementType = DataVisualization.Charting.ChartElementType.DataPoint Then
-                Dim Idx As Object = HitTest_Result.PointIndex
+                Dim Idx As Integer = HitTest_Result.PointIndex
                 ' HitTest gives the point under the pointer. This compares it with the previous
                 ' point by distance in data units and keeps the closer one. A tie keeps the
                 ' earlier point. Index 0 has no previous point.
@@ -653,24 +653,15 @@ Partial Public Module ChartZoomPan
     Private Sub DrawZoomRect(chart As DataVisualization.Charting.Chart)
 
         'Draw a variable zoom toRectangle
-        Dim selectPen As New Pen(Color.Black, 1.0F)
-        selectPen.DashStyle = System.Drawing.Drawing2D.DashStyle.Dot
-
-        'Set up the pen for drawing the zoom toRectangle
         Dim rc As Rectangle = chart.RectangleToScreen(zoomRect)
 
-        ' DrawReversibleFrame works in screen coordinates, hence RectangleToScreen. The pen above
-        ' is not used for this frame.
+        ' DrawReversibleFrame works in screen coordinates, hence RectangleToScreen.
         ControlPaint.DrawReversibleFrame(rc, chart.BackColor, FrameStyle.Thick)
     End Sub
 
     Private Sub DrawPanDir(chart As DataVisualization.Charting.Chart)
 
         'Draw a variable panning line
-        Dim selectPen As New Pen(Color.Black, 1.0F)
-        selectPen.DashStyle = System.Drawing.Drawing2D.DashStyle.Dot
-
-        'Set up the pen for drawing the panning line
         Dim rc1 As Point = chart.PointToScreen(panStart)
         Dim rc2 As Point = chart.PointToScreen(panEnd)
 

@@ -271,8 +271,7 @@ Partial Friend Class Form05_FoilGeo
     End Sub
 
     Private Sub LoadFoil(ByVal FoilName As String, ByVal Confirmation As Boolean)
-        Dim tmp As New MyFoil
-        tmp = foil(1).Clone
+        Dim tmp As MyFoil = foil(1).Clone
         ' A non-empty message means the load succeeded; an empty one restores the copy taken
         ' before loading, so a failed load leaves the current foil unchanged.
         Dim msg As String = foil(1).LoadFoil(FoilName)
@@ -282,7 +281,7 @@ Partial Friend Class Form05_FoilGeo
             FoilDatasToTextBoxes(1)
             FoilUnsaved = False
         Else
-            foil(1) = tmp.Clone
+            foil(1) = tmp
         End If
 
         ' The message is shown only when the user asked for confirmation.
@@ -292,11 +291,11 @@ Partial Friend Class Form05_FoilGeo
     End Sub
 
     ''' <summary>
-    ''' FoilName is untyped and turned into a string; any write error gives a localized message.
+    ''' Any write error gives a localized message.
     ''' </summary>
-    Private Sub WriteFoil(ByVal FoilName)
+    Private Sub WriteFoil(ByVal FoilName As String)
         Try
-            foil(1).WriteFoil(CStr(FoilName))
+            foil(1).WriteFoil(FoilName)
         Catch
             MsgBox(txt_FileWriteError(LangIndex))
         End Try

@@ -49,7 +49,6 @@ Partial Friend Class Form05_FoilGeo
         LoadFoil("", ckb_Confirm.Checked)
         ' foil(0) keeps the copy that Undo restores; foil(1) is the working foil and foil(2) the
         ' background foil.
-        foil(0) = New MyFoil
         foil(0) = foil(1).Clone
         FoilUnsaved = False
     End Sub
@@ -77,7 +76,6 @@ Partial Friend Class Form05_FoilGeo
 
     Private Sub Btn_SetClick(sender As Object, e As EventArgs)
         If foil(1).Name <> "" Then
-            foil(0) = New MyFoil
             foil(0) = foil(1).Clone
             ' Writing and reloading "tmp" refreshes the list, chart and dimension boxes.
             WriteFoil("tmp")
@@ -87,7 +85,6 @@ Partial Friend Class Form05_FoilGeo
 
     Private Sub btn_UndoClick(sender As Object, e As EventArgs)
         If foil(0).Name <> "" Then
-            foil(1) = New MyFoil
             ' After undo, foil(0) and foil(1) hold the same geometry.
             foil(1) = foil(0).Clone
             WriteFoil("tmp")

@@ -386,7 +386,7 @@ Partial Friend Class Form05_FoilGeo
     End Sub
 
     Private Sub btn_UserNoteClick(sender As Object, e As EventArgs)
-        Using box As Object = New Form11_UserNote("current foil polar", foil(1).UserNote, True)
+        Using box As New Form11_UserNote("current foil polar", foil(1).UserNote, True)
             box.ShowDialog()
             ' MyText is read after the dialog closes and before the box is disposed.
             foil(1).UserNote = box.MyText

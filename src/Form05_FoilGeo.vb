@@ -15,7 +15,7 @@ Partial Class Form05_FoilGeo
     ''' </summary>
     Dim rs As New FormResizer ' functions to save/restore forms location, size, state
     Dim CurPoint As DataPoint = Nothing
-    Dim cht_Foil_OldWidth As Object = 722
+    Dim cht_Foil_OldWidth As Integer = 722
     ''' <summary>
     ''' The upper and lower defaults share the same eight x stations. Both start and end at y = 0,
     ''' so the surfaces meet at both edges.
@@ -138,13 +138,12 @@ Partial Class Form05_FoilGeo
 
     Private Sub Form05_Load(sender As Object, e As EventArgs) Handles Me.Load
         If init.SaveFormsPos Then
-            Dim w As MyAppConfig = init
             ' The saved size is restored only when it is more than half the current width and
             ' height, so a collapsed or tiny saved size is ignored.
-            If Val(w.Form05SizeLoc.Size.Width) > CInt(Me.Size.Width / 2) And Val(w.Form05SizeLoc.Size.Height) > CInt(Me.Size.Height / 2) Then
+            If Val(init.Form05SizeLoc.Size.Width) > CInt(Me.Size.Width / 2) And Val(init.Form05SizeLoc.Size.Height) > CInt(Me.Size.Height / 2) Then
                 Me.StartPosition = FormStartPosition.Manual
-                Me.Location = w.Form05SizeLoc.Location
-                Me.Size = w.Form05SizeLoc.Size
+                Me.Location = init.Form05SizeLoc.Location
+                Me.Size = init.Form05SizeLoc.Size
             End If
         End If
     End Sub

@@ -277,7 +277,7 @@ Partial Public Class Form10_PlaneAnalysis
 
     Private Sub btn_UserNoteClick(ByVal sender As Object, ByVal e As EventArgs)
         ' MyText is read after the dialog closes and before the form is disposed.
-        Using frm As Object = New Form11_UserNote("current plane", Planes(1).UserNote, True)
+        Using frm As New Form11_UserNote("current plane", Planes(1).UserNote, True)
             frm.ShowDialog()
             Planes(1).UserNote = frm.MyText
         End Using
@@ -313,8 +313,7 @@ Partial Public Class Form10_PlaneAnalysis
 
     Private Sub cbb_Wing_DragRClSelectedIndexChanged(sender As Object, e As EventArgs)
         ' 1 selects the wing and 3 the tail; the same mapping is used in PerfsCalc.
-        Dim Nx As Object = If(rbt_Wing.Checked, 1, 3)
-        UpdateWingAlone(Nx)
+        UpdateWingAlone(If(rbt_Wing.Checked, 1, 3))
     End Sub
 
     Private Sub cbb_PlaneSpeed_DragRClSelectedIndexChanged(sender As Object, e As EventArgs)
@@ -451,7 +450,7 @@ Partial Public Class Form10_PlaneAnalysis
         ' Climb is never computed here, only through SolveClimb.
         Select Case tabControl1.SelectedIndex
             Case 0
-                Dim Nx As Object = If(rbt_Wing.Checked, 1, 3)
+                Dim Nx As Integer = If(rbt_Wing.Checked, 1, 3)
                 Planes(1).CalcWingAlone(Nx)
                 UpdateWingAlone(Nx)
 
