@@ -7,10 +7,6 @@ Partial Public Module AeroPlaneModule
 
     Partial Public Class MyPlane
 
-#Region " Calculation variables - Do not serialize "
-
-#End Region
-
         ''' <summary>
         ''' Returns Nothing when the dialog is cancelled or the file cannot be read.
         ''' </summary>

@@ -175,14 +175,15 @@ Partial Public Class Form10_PlaneAnalysis
                 If cbb_PlaneSpeed_DragRCl.SelectedIndex = 0 Then
                     cht_PlaneSpeed_DragRCl.Series.Item("Wing_Drag_foil").Points.AddXY(.Cl_L, .Wings(1).Cd_L)
                     cht_PlaneSpeed_DragRCl.Series.Item("Wing_Drag_induced").Points.AddXY(.Cl_L, .Wings(1).Cdi_L)
-                    ' Tail coefficients are multiplied by w(3).S2(0) / w(1).S2(0) so they share
-                    ' the wing's divisor. For example, a tail Cd of 0.02 with 0.1 against 0.5
-                    ' plots as 0.004.
+                    ' Tail coefficients are multiplied by the tail's PanelAreas2(0) over the
+                    ' wing's so they share the wing's divisor. For example, a tail Cd of 0.02
+                    ' with 0.1 against 0.5 plots as 0.004.
                     cht_PlaneSpeed_DragRCl.Series.Item("Tail_Drag_foil").Points.AddXY(.Cl_L, .Wings(3).Cd_L * Planes(1).Wings(3).PanelAreas2(0) / Planes(1).Wings(1).PanelAreas2(0))
                     cht_PlaneSpeed_DragRCl.Series.Item("Tail_Drag_induced").Points.AddXY(.Cl_L, .Wings(3).Cdi_L * Planes(1).Wings(3).PanelAreas2(0) / Planes(1).Wings(1).PanelAreas2(0))
                     'fin drag
                     cht_PlaneSpeed_DragRCl.Series.Item("Fin_Drag").Points.AddXY(.Cl_L, (.Wings(4).Cdtot_L * Planes(1).Wings(4).PanelAreas2(0) / Planes(1).Wings(1).PanelAreas2(0)) * If(Planes(1).Wings(4).Ypos <> 0, 2, 1))
-                    ' The fuselage Cd is rescaled the same way, by f(1).S / w(1).S2(0).
+                    ' The fuselage Cd is rescaled the same way, by its SurfaceArea over the
+                    ' wing's PanelAreas2(0).
                     cht_PlaneSpeed_DragRCl.Series.Item("Fuse_Drag").Points.AddXY(.Cl_L, .Fuselages(1).Cd * Planes(1).Fuselages(1).SurfaceArea / Planes(1).Wings(1).PanelAreas2(0))
                 Else
                     cht_PlaneSpeed_DragRCl.Series.Item("Wing_Drag_foil").Points.AddXY(.Cl_N, .Wings(1).Cd_N)
@@ -459,7 +460,8 @@ Partial Public Class Form10_PlaneAnalysis
         ' Val reads only the leading number of the text and gives 0 when there is none.
         Planes(1).PerfsSettings.Weight = Val(mtb_PlaneWeight1.Text)
 
-        ' For example, a weight of 1.5 and a w(1).S2(0) of 0.3 give Math.Round(5000) = 5000.
+        ' For example, a weight of 1.5 and a wing PanelAreas2(0) of 0.3 give Math.Round(5000) =
+        ' 5000.
         Dim W As Single = Math.Round(1000 * Planes(1).PerfsSettings.Weight / Planes(1).Wings(1).PanelAreas2(0))
         ' An infinite result, which comes from a zero divisor with a nonzero weight, shows "-"
         ' instead of a number.
@@ -472,8 +474,8 @@ Partial Public Class Form10_PlaneAnalysis
 
     '================================================================================================
     Friend Sub CalcStaticMargin()
-        ' Margin in percent is 100 * (XFtot - CG) / CMA2(0), rounded to one decimal. For example,
-        ' XFtot 120, CG 100 and CMA2(0) 200 give 10.
+        ' Margin in percent is 100 * (XFtot - CG) / MeanAerodynamicChords2(0), rounded to one
+        ' decimal. For example, XFtot 120, CG 100 and a MAC of 200 give 10.
         lbl_StaticMargin.Text = Math.Round(100 * ((Planes(1).XFtot - Val(mtb_CGposmm.Text)) / Planes(1).Wings(1).MeanAerodynamicChords2(0)), 1)
         ' CgPercent is built from the label's rounded text rather than the unrounded value. With
         ' pcXFtot 0.35 and a margin of 10, it becomes 35 - 10 = 25.

@@ -24,7 +24,7 @@ Partial Public Class Form10_PlaneAnalysis
             SpeedAxisInterval = 25
         End If
 
-        '设置图标坐标上限
+        'Speed axis maxima
         cht_PlaneLift_ClSpeed.ChartAreas(0).AxisX.Maximum = SpeedAxisMax
         cht_PlaneLift_DragRV.ChartAreas(0).AxisX.Maximum = SpeedAxisMax
         cht_PlaneLift_ClCdV.ChartAreas(0).AxisX.Maximum = SpeedAxisMax
@@ -53,7 +53,7 @@ Partial Public Class Form10_PlaneAnalysis
         cht_Climb_RPMV.Tag.UpdateAxisBaseData()
 
 
-        '设置坐标轴标题
+        'Axis titles
         cht_PlaneLift_ClSpeed.ChartAreas(0).AxisX.Title = txt_Speed(LangIndex) & " (" & init.SpeedUnit & ")"
         cht_PlaneLift_DragRV.ChartAreas(0).AxisX.Title = txt_Speed(LangIndex) & " (" & init.SpeedUnit & ")"
         cht_PlaneLift_ClCdV.ChartAreas(0).AxisX.Title = txt_Speed(LangIndex) & " (" & init.SpeedUnit & ")"
