@@ -89,10 +89,10 @@ Partial Public Module AeroPlaneModule
             ' Definition of arms allowing the calculation of applied CmCG
             '----------------------------------------------------------
 
-            Dim CGDist1 As Double = (cgpos - (Wings(1).Xpos + Wings(1).FL2(0) + 0.25 * Wings(1).MeanAerodynamicChords2(0))) / Wings(1).MeanAerodynamicChords2(0)
-            Dim CGDist3 As Double = (cgpos - (Wings(3).Xpos + Wings(3).FL2(0) + 0.25 * Wings(3).MeanAerodynamicChords2(0))) / Wings(3).MeanAerodynamicChords2(0)
+            Dim CGDist1 As Double = (cgpos - (Wings(1).Xpos + Wings(1).FlapLengths2(0) + 0.25 * Wings(1).MeanAerodynamicChords2(0))) / Wings(1).MeanAerodynamicChords2(0)
+            Dim CGDist3 As Double = (cgpos - (Wings(3).Xpos + Wings(3).FlapLengths2(0) + 0.25 * Wings(3).MeanAerodynamicChords2(0))) / Wings(3).MeanAerodynamicChords2(0)
 
-            ' The loop reads meanAlpha0 and Aa2 of both wings before its own CalcVLM calls, so the
+            ' The loop reads meanAlpha0 and AreaWeights2 of both wings before its own CalcVLM calls, so the
             ' first iteration works on the values left by these calls.
             Wings(1).CalcVLM(0, 20, 0, 0, 1, 1)
             Wings(3).CalcVLM(0, 20, 0, 0, 1, 3)
@@ -135,8 +135,8 @@ Partial Public Module AeroPlaneModule
                         wdEps1 = Av - Wings(1).YRotations(0) + Wings(3).YRotations(0)
 
                         ' following code is to evaluate the change of epsilon 3
-                        Dim deda As Single = CSng(dCldAlpha * (wdEps1 - Wings(3).meanAlpha0) * Wings(3).Aa2(0))
-                        Eps3 = 9.118906F * epsilon3 * deda / Wings(3).Aa2(0)
+                        Dim deda As Single = CSng(dCldAlpha * (wdEps1 - Wings(3).meanAlpha0) * Wings(3).AreaWeights2(0))
+                        Eps3 = 9.118906F * epsilon3 * deda / Wings(3).AreaWeights2(0)
                         ratioP = Wings(3).ENV_P / Wings(1).ENV_P
                     End If
                 End If
@@ -145,9 +145,9 @@ Partial Public Module AeroPlaneModule
                 Dim Alpha(3) As Single
                 ' Alpha() holds linear lift coefficients, not angles. Alpha(0) is the plane total
                 ' referenced to the main wing area and sizes both speed and lift.
-                Alpha(1) = CSng(dCldAlpha * (Av - Wings(1).meanAlpha0) * Wings(1).Aa2(0))
+                Alpha(1) = CSng(dCldAlpha * (Av - Wings(1).meanAlpha0) * Wings(1).AreaWeights2(0))
                 Alpha(2) = 0.0
-                Alpha(3) = CSng(dCldAlpha * (wdEps1 - Wings(3).meanAlpha0) * Wings(3).Aa2(0))
+                Alpha(3) = CSng(dCldAlpha * (wdEps1 - Wings(3).meanAlpha0) * Wings(3).AreaWeights2(0))
 
                 Alpha(0) = Alpha(1) + If(Wings(3).PanelAreas(0) > 0, kS3S1 * Alpha(3), 0)
 
@@ -220,7 +220,7 @@ Partial Public Module AeroPlaneModule
                         If TailVolume >= 0 Then
                             ' Once wing 1 is solved at this alpha, the tail downwash is recomputed
                             ' from its actual meanCl_D rather than from the linear estimate above.
-                            wdEps1 = CSng(Av - Wings(1).YRotations(0) + Wings(3).YRotations(0) - 9.118906F * epsilon1 * Wings(1).meanCl_D / Wings(1).Aa2(0))
+                            wdEps1 = CSng(Av - Wings(1).YRotations(0) + Wings(3).YRotations(0) - 9.118906F * epsilon1 * Wings(1).meanCl_D / Wings(1).AreaWeights2(0))
                         End If
                         ' Moment arms are measured from the CG, as cgpos minus the part's Xpos.
                         Wings(3).CalcVLM(wdEps1, Speed, cgpos - Wings(3).Xpos, 0, 1, 3)
@@ -426,7 +426,7 @@ iAlpha_Suite:
                 ' dAlpha is not declared in this method. Setting it True makes the loop below take
                 ' the alpha-based branch.
                 dAlpha = True
-                Dim dColByRad As Single = dCldAlpha * Wings(1).Aa2(0)   'A / rad  ...coeff (8)
+                Dim dColByRad As Single = dCldAlpha * Wings(1).AreaWeights2(0)   'A / rad  ...coeff (8)
 
                 For i As Integer = 0 To PerfsDatas.Length - 1
                     With PerfsDatas(i)

@@ -111,42 +111,42 @@ Partial Public Module AeroPlaneModule
             FrontSpan = Wings(1).ENV_F                                            'Wing Span
             FrontAspectRatio = Wings(1).AspectRatio2                              'Wing Aspect Ratio
             CmAlphaRef = Wings(1).MeanAerodynamicChords2(0)
-            FrontAerodynamicCenter = Wings(1).XF2(0)
-            FrontLiftSlope = Wings(1).Aa2(0)
+            FrontAerodynamicCenter = Wings(1).FocusX2(0)
+            FrontLiftSlope = Wings(1).AreaWeights2(0)
 
             TailArea = Wings(3).PanelAreas2(0)
             ' The arm runs from wing 1's focus to wing 3's focus. It goes negative when wing 3
             ' sits ahead.
-            TailArm = If(TailArea > 0, Wings(3).Xpos + Wings(3).XF2(0) - Wings(1).XF2(0), 0)
-            TailVolume = Wings(3).Sh2(0) * TailArm / ((Wings(1).Sh2(0) + Wings(2).Sh2(0)) * CmAlphaRef)    'HTail Volume
+            TailArm = If(TailArea > 0, Wings(3).Xpos + Wings(3).FocusX2(0) - Wings(1).FocusX2(0), 0)
+            TailVolume = Wings(3).HorizontalAreas2(0) * TailArm / ((Wings(1).HorizontalAreas2(0) + Wings(2).HorizontalAreas2(0)) * CmAlphaRef)    'HTail Volume
             ' With no wing or tail area the division is 0/0 and gives NaN, which is reset to zero
             ' here.
             If Double.IsNaN(TailVolume) Then TailVolume = 0
             TailAspectRatio = Wings(3).AspectRatio2
             TailMeanChord = Wings(3).MeanAerodynamicChords2(0)
-            TailAeroFocus = Wings(3).XF2(0)
-            TailIncidence = Wings(3).Aa2(0)
+            TailAeroFocus = Wings(3).FocusX2(0)
+            TailIncidence = Wings(3).AreaWeights2(0)
             ' Xrot is in degrees. For example, Zpos 0, Xrot 30 and ENV_F 60 give 1/3 * 0.5 * 30 =
             ' 5.
             posZs = CSng(Wings(3).Zpos + 1 / 3 * Sin(Wings(3).Xrot(0) * PI / 180) * Wings(3).ENV_F / 2)
 
             ' A nonzero Ypos counts the surface twice, as a mirrored pair.
             ExtraWingArea = Wings(4).PanelAreas2(0) * If(Wings(4).Ypos <> 0, 2, 1)
-            Sdtot = ExtraWingArea + Wings(3).Sv2(0)
+            Sdtot = ExtraWingArea + Wings(3).VerticalAreas2(0)
             ExtraWingArm = 0
             ExtraWingVolume = 0
 
             ' Formule de Roskam (Airplane Aerodynamics and Performances - J.Roskam) 
-            FuselageAeroFocus = Wings(1).XF2(0) - (Fuselages(1).Xpos + Fuselages(1).TransitionX)
+            FuselageAeroFocus = Wings(1).FocusX2(0) - (Fuselages(1).Xpos + Fuselages(1).TransitionX)
             FuselageArea = Fuselages(1).SurfaceArea
             FuselageSecondMoment = Fuselages(1).WettedArea
             ' Fuselage incidence only applies with nonzero length and area. It is then clamped to
             ' the range 0.1 to 1.2.
             If (Fuselages(1).Length * FuselageArea > 0) Then
                 If TailVolume > 0 Then
-                    FuselageIncidence = CSng(Fuselages(1).AlphaFactor * 0.2 * (1! + Wings(1).MeanAerodynamicChords2(0) / Fuselages(1).Length) * Wings(1).Aa2(0))
+                    FuselageIncidence = CSng(Fuselages(1).AlphaFactor * 0.2 * (1! + Wings(1).MeanAerodynamicChords2(0) / Fuselages(1).Length) * Wings(1).AreaWeights2(0))
                 ElseIf TailVolume < 0 Then
-                    FuselageIncidence = CSng(Fuselages(1).AlphaFactor * 0.2 * (1! + Wings(3).MeanAerodynamicChords2(0) / Fuselages(1).Length) * Wings(3).Aa2(0))
+                    FuselageIncidence = CSng(Fuselages(1).AlphaFactor * 0.2 * (1! + Wings(3).MeanAerodynamicChords2(0) / Fuselages(1).Length) * Wings(3).AreaWeights2(0))
                 Else
                     FuselageIncidence = 0.1!
                 End If
@@ -256,8 +256,8 @@ Partial Public Module AeroPlaneModule
 
                     ' Calc Laitone equivalent alpha at canard rear location
                     Alpha = Alpha0 - Wings(1).YRotations(0) + Wings(3).YRotations(0)
-                    meanAoaC = CSng(dCldAlpha * (Alpha - Wings(3).meanAlpha0) * Wings(3).Aa2(0))
-                    eSurface = 9.118906! * epsilon3 * meanAoaC / Wings(3).Aa2(0)
+                    meanAoaC = CSng(dCldAlpha * (Alpha - Wings(3).meanAlpha0) * Wings(3).AreaWeights2(0))
+                    eSurface = 9.118906! * epsilon3 * meanAoaC / Wings(3).AreaWeights2(0)
                     ratioP = CSng(Wings(3).ENV_P / Wings(1).ENV_P)
 
                 End If

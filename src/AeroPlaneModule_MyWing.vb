@@ -18,9 +18,9 @@ Partial Module AeroPlaneModule
         Public Spline As Boolean
         Public Dihedral_mm As Boolean
         Friend EndPanel As Integer
-        Friend C2 As Single()
-        Friend L2 As Single()
-        Friend FL2 As Single()
+        Friend Chords2 As Single()
+        Friend PanelLengths2 As Single()
+        Friend FlapLengths2 As Single()
         Friend DihedralAngles As Double()
         ''' <summary>
         ''' Index 0 of the per-panel arrays holds the wing total or weighted mean; indices 1 to
@@ -29,17 +29,17 @@ Partial Module AeroPlaneModule
         Friend PanelAreas As Single()
         Friend PanelAreas2 As Single()
         Friend HorizontalAreas As Single()
-        Friend Sh2 As Single()
+        Friend HorizontalAreas2 As Single()
         Friend VerticalAreas As Single()
-        Friend Sv2 As Single()
+        Friend VerticalAreas2 As Single()
         Friend MeanAerodynamicChords As Single()
         Friend MeanAerodynamicChords2 As Single()
         Friend FocusX As Single()
-        Friend XF2 As Single()
+        Friend FocusX2 As Single()
         Friend AspectRatio As Single
         Friend AspectRatio2 As Single
         Friend AreaWeights As Single()
-        Friend Aa2 As Single()
+        Friend AreaWeights2 As Single()
         Friend ENV_F As Single
         Friend ENV_P As Single
         Friend NPpc As Single
@@ -160,22 +160,22 @@ Partial Module AeroPlaneModule
             FlapLengths = New Single(5) {}
             Xrot = New Single(5) {}
             YRotations = New Single(5) {}
-            C2 = New Single(VLMStepL_) {}
-            L2 = New Single(VLMStepL_) {}
-            FL2 = New Single(VLMStepL_) {}
+            Chords2 = New Single(VLMStepL_) {}
+            PanelLengths2 = New Single(VLMStepL_) {}
+            FlapLengths2 = New Single(VLMStepL_) {}
             DihedralAngles = New Double(5) {}
             PanelAreas = New Single(5) {}
             PanelAreas2 = New Single(VLMStepL_) {}
             HorizontalAreas = New Single(5) {}
-            Sh2 = New Single(VLMStepL_) {}
+            HorizontalAreas2 = New Single(VLMStepL_) {}
             VerticalAreas = New Single(5) {}
-            Sv2 = New Single(VLMStepL_) {}
+            VerticalAreas2 = New Single(VLMStepL_) {}
             MeanAerodynamicChords = New Single(5) {}
             MeanAerodynamicChords2 = New Single(VLMStepL_) {}
             FocusX = New Single(5) {}
-            XF2 = New Single(VLMStepL_) {}
+            FocusX2 = New Single(VLMStepL_) {}
             AreaWeights = New Single(5) {}
-            Aa2 = New Single(VLMStepL_) {}
+            AreaWeights2 = New Single(VLMStepL_) {}
 
             LEptsX_F = New Double(5) {}
             LEptsX_P = New Double(5) {}
@@ -301,8 +301,8 @@ Partial Module AeroPlaneModule
             ReDim PanelAreas(EndPanel), HorizontalAreas(EndPanel), VerticalAreas(EndPanel), MeanAerodynamicChords(EndPanel), FocusX(EndPanel), AreaWeights(EndPanel)
             ' ReDim without Preserve zeroes these arrays. Index 0 of each is a running total, so
             ' every call of Calc starts its sums from zero.
-            ReDim PanelAreas2(VLMstepL), Sh2(VLMstepL), Sv2(VLMstepL), MeanAerodynamicChords2(VLMstepL), XF2(VLMstepL), Aa2(VLMstepL)
-            ReDim C2(VLMstepL), L2(VLMstepL), FL2(VLMstepL)
+            ReDim PanelAreas2(VLMstepL), HorizontalAreas2(VLMstepL), VerticalAreas2(VLMstepL), MeanAerodynamicChords2(VLMstepL), FocusX2(VLMstepL), AreaWeights2(VLMstepL)
+            ReDim Chords2(VLMstepL), PanelLengths2(VLMstepL), FlapLengths2(VLMstepL)
             ENV_F = 0
             ENV_P = 0
             AspectRatio = 0
@@ -460,34 +460,34 @@ Partial Module AeroPlaneModule
                 If PanelAreas(0) > 0 Then
                     For i = 0 To VLMstepL
                         LESptsX_P(i) = If(i > 0, LESptsX_P(i - 1) + (LESptsX_F(i) - LESptsX_F(i - 1)) * Math.Cos(LESptsD(i)), 0)
-                        C2(i) = TESptsY(i) - LESptsY(i)
-                        FL2(i) = LESptsY(i)
+                        Chords2(i) = TESptsY(i) - LESptsY(i)
+                        FlapLengths2(i) = LESptsY(i)
                         If i > 0 Then
-                            L2(i) = LESptsX_F(i) - LESptsX_F(i - 1)
-                            PanelAreas2(i) = (C2(i - 1) + C2(i)) / 2 * L2(i) / 10000
-                            Sh2(i) = PanelAreas2(i) * Math.Cos(LESptsD(i)) ^ 2
-                            Sv2(i) = PanelAreas2(i) * Math.Sin(LESptsD(i)) ^ 2
-                            MeanAerodynamicChords2(i) = C2(i) + ((2 * C2(i - 1) + C2(i)) * (C2(i - 1) - C2(i)) / (3 * (C2(i - 1) + C2(i))))
-                            XF2(i) = FL2(i - 1) + ((FL2(i) - FL2(i - 1)) * (C2(i - 1) + 2 * C2(i)) / (3 * (C2(i - 1) + C2(i)))) + 0.25 * MeanAerodynamicChords2(i)
+                            PanelLengths2(i) = LESptsX_F(i) - LESptsX_F(i - 1)
+                            PanelAreas2(i) = (Chords2(i - 1) + Chords2(i)) / 2 * PanelLengths2(i) / 10000
+                            HorizontalAreas2(i) = PanelAreas2(i) * Math.Cos(LESptsD(i)) ^ 2
+                            VerticalAreas2(i) = PanelAreas2(i) * Math.Sin(LESptsD(i)) ^ 2
+                            MeanAerodynamicChords2(i) = Chords2(i) + ((2 * Chords2(i - 1) + Chords2(i)) * (Chords2(i - 1) - Chords2(i)) / (3 * (Chords2(i - 1) + Chords2(i))))
+                            FocusX2(i) = FlapLengths2(i - 1) + ((FlapLengths2(i) - FlapLengths2(i - 1)) * (Chords2(i - 1) + 2 * Chords2(i)) / (3 * (Chords2(i - 1) + Chords2(i)))) + 0.25 * MeanAerodynamicChords2(i)
                             PanelAreas2(0) += symm * PanelAreas2(i)
-                            Sh2(0) += symm * Sh2(i)
-                            Sv2(0) += symm * Sv2(i)
+                            HorizontalAreas2(0) += symm * HorizontalAreas2(i)
+                            VerticalAreas2(0) += symm * VerticalAreas2(i)
                         End If
                     Next
                     For i = 1 To VLMstepL
-                        MeanAerodynamicChords2(0) += MeanAerodynamicChords2(i) * symm * Sh2(i) / Sh2(0)
-                        XF2(0) += XF2(i) * symm * Sh2(i) / Sh2(0)
-                        FL2(0) += FL2(i) * symm * Sh2(i) / Sh2(0)
-                        Aa2(i) = Math.Cos(LESptsD(i)) ^ 2
+                        MeanAerodynamicChords2(0) += MeanAerodynamicChords2(i) * symm * HorizontalAreas2(i) / HorizontalAreas2(0)
+                        FocusX2(0) += FocusX2(i) * symm * HorizontalAreas2(i) / HorizontalAreas2(0)
+                        FlapLengths2(0) += FlapLengths2(i) * symm * HorizontalAreas2(i) / HorizontalAreas2(0)
+                        AreaWeights2(i) = Math.Cos(LESptsD(i)) ^ 2
                     Next
                     ' Neutral point as a percentage of the MAC, measured from the MAC leading
-                    ' edge. XF2 8, FL2 4 and MAC 16 give 25.
-                    NPpc = 100 * (XF2(0) - FL2(0)) / MeanAerodynamicChords2(0)
+                    ' edge. FocusX2 8, FlapLengths2 4 and MAC 16 give 25.
+                    NPpc = 100 * (FocusX2(0) - FlapLengths2(0)) / MeanAerodynamicChords2(0)
                     AspectRatio2 = (ENV_F / 100) ^ 2 / PanelAreas2(0)
                     ' Span squared over area. ENV_F 200 and an area of 0.5 give 2^2/0.5 = 8.
                     AspectRatio = (ENV_F / 100) ^ 2 / PanelAreas(0)
                     'On the Aerodynamic Forces Acting on the Leading 1-Edge Vortices Of Wings, 1949, by Leonard I. P01hamus,Langley Field, Va, P.18 fig. 16, P.24 4.1.3&4
-                    Sweep50pMAC = Math.Atan(((XF2(0) + (MeanAerodynamicChords2(0) / 4) - (Chords(0) / 2)) / (0.53 * ENV_P / 2)))
+                    Sweep50pMAC = Math.Atan(((FocusX2(0) + (MeanAerodynamicChords2(0) / 4) - (Chords(0) / 2)) / (0.53 * ENV_P / 2)))
                     ' For aspect ratio 8 with no sweep: 0.95*8/(1.9+sqrt(3.61+64)) = 7.6/10.12 =
                     ' 0.75.
                     A_Polhamus = 0.95 * AspectRatio2 / (1.9 + (3.61 + ((AspectRatio2 / (Math.Cos(Sweep50pMAC))) ^ 2)) ^ 0.5) 'Same Formula as Raymer AR Corrected for Oswald Relationship (0.95) Sadraey P.107-110 (1949, by Leonard I. P01hamus,Langley Field, Va, P.10 eq(11))
@@ -498,7 +498,7 @@ Partial Module AeroPlaneModule
                     Next
 
                     For i = 1 To VLMstepL
-                        Aa2(0) += A_Polhamus * symm * PanelAreas2(i) * Aa2(i) / PanelAreas2(0)
+                        AreaWeights2(0) += A_Polhamus * symm * PanelAreas2(i) * AreaWeights2(i) / PanelAreas2(0)
                     Next
 
                 Else
@@ -508,14 +508,14 @@ Partial Module AeroPlaneModule
                     AspectRatio2 = 0
                     AreaWeights(0) = 0
                     PanelAreas2(0) = 0
-                    Sh2(0) = 0
-                    Sv2(0) = 0
+                    HorizontalAreas2(0) = 0
+                    VerticalAreas2(0) = 0
                     MeanAerodynamicChords2(0) = 0
-                    XF2(0) = 0
-                    Aa2(0) = 0
-                    C2(0) = 0
-                    L2(0) = 0
-                    FL2(0) = 0
+                    FocusX2(0) = 0
+                    AreaWeights2(0) = 0
+                    Chords2(0) = 0
+                    PanelLengths2(0) = 0
+                    FlapLengths2(0) = 0
                     NPpc = 0
                 End If
             End If
@@ -692,11 +692,11 @@ Partial Module AeroPlaneModule
             Oswald_N = If(meanCdi_N > 0, meanCl_N ^ 2 / (Math.PI * AspectRatio2 * meanCdi_N), 0)
 
             ' 1.5D: the wing's own linear lift model and the induced drag of its aspect ratio.
-            meanCl_D = dCldAlpha * Aa2(0) * (Alpha - meanAlpha0)
+            meanCl_D = dCldAlpha * AreaWeights2(0) * (Alpha - meanAlpha0)
             meanCdi_D = meanCl_D ^ 2 / (Math.PI * AspectRatio2)
             meanCd_D = meanCd_L
             meanCm_D = meanCm0
-            meanCmCG_D = meanCm0 + meanCl_D * (CGpos - XF2(0)) / mac
+            meanCmCG_D = meanCm0 + meanCl_D * (CGpos - FocusX2(0)) / mac
 
             meanCdtot_D = meanCd_D + meanCdi_D : meanCdtot_L = meanCd_L + meanCdi_L : meanCdtot_N = meanCd_N + meanCdi_N
             meanClCd_D = meanCl_D / meanCdtot_D : meanClCd_L = meanCl_L / meanCdtot_L : meanClCd_N = meanCl_N / meanCdtot_N

@@ -43,7 +43,7 @@ Public Class Form02_Wings
                 text.AppendLine("  Span (mm)            " & FormatNb(.ENV_F, 1))
                 text.AppendLine("  Aspect ratio         " & FormatNb(.AspectRatio2, 2))
                 text.AppendLine("  MAC (mm)             " & FormatNb(.MeanAerodynamicChords2(0), 1))
-                text.AppendLine("  Neutral point (mm)   " & FormatNb(.XF2(0), 1) & " (" & FormatNb(.NPpc, 1) & " % MAC)")
+                text.AppendLine("  Neutral point (mm)   " & FormatNb(.FocusX2(0), 1) & " (" & FormatNb(.NPpc, 1) & " % MAC)")
             End With
         Next
         Return text.ToString
